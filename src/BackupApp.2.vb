@@ -51,7 +51,7 @@ Partial Public Class BackupApp
         ' interval is not started again.
         TimerListDrives.Enabled = False
         ScanAllDrives()
-        HintToolTip.SetToolTip(SettingsButton, "Beep: Beep level " & AppSettings.BeepLevel & ", Mute: Will temporarily mute the beep.")
+        HintToolTip.SetToolTip(SettingsButton, "Beep: Beep level " & My.Settings.BeepLevel & ", Mute: Will temporarily mute the beep.")
     End Sub
 
     Public Sub TimerCopyProgress_Tick(sender As Object, e As System.EventArgs) Handles CopyProgressTimer.Tick
@@ -68,13 +68,13 @@ Partial Public Class BackupApp
                 _progressMaximum = 100 - Int((_pendingValue / SourceDirSize) * 100)
 
                 DetailsPanel.Visible = True
-                ' The text "x  " marks a target that is not chosen, so its bar and percent label
+                ' The text "NIL" marks a target that is not chosen, so its bar and percent label
                 ' stay hidden.
-                If BackupTarget1Label.Text <> "x  " Then
+                If BackupTarget1Label.Text <> "NIL" Then
                     PrimaryProgressBar.Visible = True
                     PrimaryPercentLabel.Visible = True
                 End If
-                If SizeLabel.Text <> "x  " Then
+                If SizeLabel.Text <> "NIL" Then
                     SecondaryProgressBar.Visible = True
                     SecondaryPercentLabel.Visible = True
                 End If
@@ -119,6 +119,7 @@ Partial Public Class BackupApp
 #End Region 'Timers
 
     Private Sub OnFormLoad(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        OpenDatabase()
         ' The designer's default link is swapped for one that covers the whole text.
         HelpLinkLabel.Links.Remove(HelpLinkLabel.Links(0))
         HelpLinkLabel.Links.Add(0, HelpLinkLabel.Text.Length, Globals.webpageHelp)
@@ -128,9 +129,10 @@ Partial Public Class BackupApp
         InfoLabel.Parent = LogoPictureBox
         BannerPanel.Parent = Me
         TimerListDrives.Interval = 600
+        TimerListDrives.Enabled = True
         LBLinfoForeColor = Me.ResultLabel.BackColor
-        Core.PlaySound.LaLa(2000)
-        Call Core.PlaySound.LaLa(1000)
+        CustomThreadServices1.PlayTone(2000)
+        Call CustomThreadServices1.PlayTone(1000)
     End Sub
 
 
@@ -171,8 +173,8 @@ Partial Public Class BackupApp
     Private Sub OnStartScanClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles BackButton.Click
         ' No scan can start while the settings form is open; focus is sent back to that form
         ' instead.
-        If Core.SettingsForm.Visible Then
-            Core.SettingsForm.Focus()
+        If CustomThreadServices1.Visible Then
+            CustomThreadServices1.Focus()
             Exit Sub
         End If
         RefreshButton.Focus()

@@ -24,7 +24,7 @@ Partial Public Class BackupApp
 
 
         SourceLabel.Text = "NIL"
-        UnlockSourceButton.Text = "NIL"
+        BackupTarget1Label.Text = "NIL"
         SizeLabel.Text = "NIL"
 
         HideAllPanels()
@@ -243,18 +243,18 @@ Partial Public Class BackupApp
 
     End Sub
 
-    Private Sub FocusGridIfHidden(ByVal sender As Object, ByVal e As EventArgs)
-        If tabBackup.Visible = False Then DriveGrid.Focus()
+    Private Sub FocusGridIfHidden(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Activated
+        If DetailsPanel.Visible = False Then DriveGrid.Focus()
     End Sub
 
-    Private Sub OnSelectionChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnSelectionChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ViewLogButton.Click
 
         RefreshButton.Focus()
-        If ScanButton.Visible = True Or DestinationFileBrowser.Visible = True Or ExitButton.Visible = True Then
+        If ScanButton.Visible = True Or Target2Button.Visible = True Or ExitButton.Visible = True Then
             ScanButton.Visible = False
-            DestinationFileBrowser.Visible = False
+            Target2Button.Visible = False
             ExitButton.Visible = False
-            UnlockSourceButton.Text = "NIL"
+            BackupTarget1Label.Text = "NIL"
             SizeLabel.Text = "NIL"
             ResultPanel.Visible = False
         End If
@@ -273,7 +273,7 @@ Partial Public Class BackupApp
             Dim coring2 As DialogResult = argBox.ShowDialog()
             SourceLabel.Text = "NIL"
             WindowMessageSender.chgChampThread(False)
-            chkReDo.Visible = False
+            ViewLogButton.Visible = False
             DriveGrid.ClearSelection()
             Return
 
@@ -324,7 +324,7 @@ Partial Public Class BackupApp
             Dim coring5 As DialogResult = argBox.ShowDialog()
             SourceLabel.Text = "NIL"
             WindowMessageSender.chgChampThread(False)
-            chkReDo.Visible = False
+            ViewLogButton.Visible = False
             DriveGrid.ClearSelection()
             Return
 
@@ -337,7 +337,7 @@ Partial Public Class BackupApp
             Dim argBox As New TimedNoticeForm(letter, "Source Drive:", "2")
             Dim coring4 As DialogResult = argBox.ShowDialog()
             WindowMessageSender.chgChampThread(False)
-            chkReDo.Visible = False
+            ViewLogButton.Visible = False
             DriveGrid.ClearSelection()
             Return
         End If
@@ -352,14 +352,14 @@ Partial Public Class BackupApp
             Dim coring1 As DialogResult = argBox.ShowDialog()
             SourceLabel.Text = "NIL"
             WindowMessageSender.chgChampThread(False)
-            chkReDo.Visible = False
+            ViewLogButton.Visible = False
             DriveGrid.ClearSelection()
             Return
 
         End If
 
         ' The drive may not already be shown in either of the other two slots.
-        If SourceLabel.Text = UnlockSourceButton.Text Or SourceLabel.Text = SizeLabel.Text Then
+        If SourceLabel.Text = BackupTarget1Label.Text Or SourceLabel.Text = SizeLabel.Text Then
             letter = StringDecoder.DecodeString(975637829) & SourceLabel.Text & StringDecoder.DecodeString(975637818)
             letter = letter & Environment.NewLine & Environment.NewLine & StringDecoder.DecodeString(975638009)
 
@@ -367,7 +367,7 @@ Partial Public Class BackupApp
             Dim coring3 As DialogResult = argBox.ShowDialog()
             SourceLabel.Text = "NIL"
             WindowMessageSender.chgChampThread(False)
-            chkReDo.Visible = False
+            ViewLogButton.Visible = False
             DriveGrid.ClearSelection()
             Return
         End If
@@ -396,7 +396,7 @@ Partial Public Class BackupApp
             Dim argBox As New TimedNoticeForm(letter, "Source Drive:", "2")
             Dim coring4 As DialogResult = argBox.ShowDialog()
             WindowMessageSender.chgChampThread(False)
-            chkReDo.Visible = False
+            ViewLogButton.Visible = False
             DriveGrid.ClearSelection()
             Return
         End If
@@ -460,7 +460,7 @@ chicken:
 
         If SourceLabel.Text = "NIL" Then
             ResultPanel.Visible = False
-            UnlockSourceButton.Text = "NIL"
+            BackupTarget1Label.Text = "NIL"
             SizeLabel.Text = "NIL"
 
             Dim letter As String = "There's no source selected. Select a source by choosing a row corresponding to the drive of your preference."
@@ -470,8 +470,8 @@ chicken:
             Return
         End If
 
-        If UnlockSourceButton.Text = SourceLabel.Text Then
-            UnlockSourceButton.Text = "NIL"
+        If BackupTarget1Label.Text = SourceLabel.Text Then
+            BackupTarget1Label.Text = "NIL"
             Dim letter As String = "Source options read from user configuration files."
             letter = letter & Environment.NewLine & Environment.NewLine & StringDecoder.DecodeString(975637356)
 
@@ -491,7 +491,7 @@ chicken:
         End If
 
         ' A destination without a source slot set is cleared.
-        If UnlockSourceButton.Text = "NIL" Then
+        If BackupTarget1Label.Text = "NIL" Then
             If SizeLabel.Text <> "NIL" Then
                 SizeLabel.Text = "NIL"
                 Dim letter As String = StringDecoder.DecodeString(975637447)
@@ -502,7 +502,7 @@ chicken:
             End If
         End If
 
-        If SizeLabel.Text = UnlockSourceButton.Text Then
+        If SizeLabel.Text = BackupTarget1Label.Text Then
             SizeLabel.Text = "NIL"
             Dim letter1 As String = StringDecoder.DecodeString(975637423)
             letter1 = letter1 & Environment.NewLine & Environment.NewLine & StringDecoder.DecodeString(975637256)
@@ -539,7 +539,7 @@ chicken:
         ' Closing is offered only while the background worker is idle. Otherwise only a notice is
         ' shown.
         If bgwWorker.IsBusy = False Then
-            SoundForm.LaLa(400)
+            CustomThreadServices1.PlayTone(400)
             Dim letter As String = StringDecoder.DecodeString(975636583)
             Dim argBox As New TimedNoticeForm(letter, StringDecoder.DecodeString(975636548), StringDecoder.DecodeString(975636530))
             Dim answer As DialogResult = argBox.ShowDialog()
@@ -552,12 +552,12 @@ chicken:
                 bgwWorker.Dispose()
                 ' The database form's row index is reset and that form is reloaded before this
                 ' form closes.
-                DatabaseForm.DBRowIndex = 0
-                DatabaseForm.ReloadButton.PerformClick()
+                DatabaseSearchForm.DBRowIndex = 0
+                DatabaseSearchForm.ReloadButton.PerformClick()
                 Close()
             End If
         Else
-            SoundForm.LaLa(400)
+            CustomThreadServices1.PlayTone(400)
             Dim letter As String = StringDecoder.DecodeString(975636539)
             Dim argBox As New TimedNoticeForm(letter, "Source Drive:", "2")
             Dim answer As DialogResult = argBox.ShowDialog()
@@ -570,7 +570,7 @@ chicken:
     Public Sub AttentionBlinker(ByVal whattoblink As Object)
         Dim origcolor As Object = whattoblink.BackColor
 
-        SoundForm.LaLa(1000)
+        CustomThreadServices1.PlayTone(1000)
         Dim i As Integer = 0
         Application.DoEvents()
         ' There are four toggles at 200 ms each, so the blink takes about 0.8 s. DoEvents keeps

@@ -4,13 +4,13 @@ Imports System.IO
 Partial Public Class BackupApp
     Inherits System.Windows.Forms.Form
 
-    Private Sub SourceCellClick(ByVal e As Object, ByVal e1 As System.EventArgs)
+    Private Sub SourceCellClick(ByVal e As Object, ByVal e1 As System.EventArgs) Handles ScanButton.Click
 
         RefreshButton.Focus()
 
         ' Set to True for the handler's work. Every path below puts it back to False, including
         ' the early exit.
-        WindowMessageSender.IsEventLoggingDone(True)
+        WindowMessageSender.chgChampThread(True)
 
         Dim rowIndex As Integer
 
@@ -18,20 +18,20 @@ Partial Public Class BackupApp
         ' no selection, rowIndex stays 0 and the label and size are left as they were.
         For Each T2SCell As DataGridViewCell In DriveGrid.SelectedCells
             rowIndex = T2SCell.RowIndex
-            Target1TargetCutomized.Text = DriveGrid.Rows(rowIndex).Cells(StringDecoder.DecodeString(975634716)).Value
+            BackupTarget1Label.Text = DriveGrid.Rows(rowIndex).Cells(StringDecoder.DecodeString(975634716)).Value
             SelectedSourceSize = DriveGrid.Rows(rowIndex).Cells(StringDecoder.DecodeString(975634877)).Value
 
         Next
 
         ' Target 1 may not be the source drive. The label is reset to the same decoded value that
         ' the other checks treat as "not selected".
-        If Target1TargetCutomized.Text = SourceLabel.Text Then
-            Target1TargetCutomized.Text = StringDecoder.DecodeString(975635663)
+        If BackupTarget1Label.Text = SourceLabel.Text Then
+            BackupTarget1Label.Text = StringDecoder.DecodeString(975635663)
             Dim msg As String
             msg = "You have selected the same drive, as Backup Source." & System.Environment.NewLine & System.Environment.NewLine & "Backup Source of the database cannot be selected as a target."
             Dim attnm As New TimedNoticeForm(msg, "OK", "CAUTION")
             Dim r As DialogResult = attnm.ShowDialog
-            WindowMessageSender.IsEventLoggingDone(False)
+            WindowMessageSender.chgChampThread(False)
 
             ScanButton.Visible = False
             WorkingOnItLabel.Visible = False
@@ -49,12 +49,12 @@ Partial Public Class BackupApp
 
                 'if we get here, then neither targets are identical to Source so we can try to deselect from datagridview
                 DisplayInfo(System.Environment.NewLine & System.Environment.NewLine & System.Environment.NewLine & "Now Selecting Source and Target Drives." & System.Environment.NewLine & System.Environment.NewLine & "Please Deselect Target Drives that are not to be Selected.")
-                AttentionBlinker(Target1TargetCutomized)
+                AttentionBlinker(BackupTarget1Label)
 
             Else
 
                 Target1IndexSource = -1
-                Target1TargetCutomized.Text = StringDecoder.DecodeString(975635663)
+                BackupTarget1Label.Text = StringDecoder.DecodeString(975635663)
                 Dim msg As String = "The  Selected Target Drive does not have Sufficient Space to Back Up Your Files."
                 msg = msg & System.Environment.NewLine & System.Environment.NewLine & "Please select Another target drive"
                 Dim attn As New TimedNoticeForm(msg, "OK", "CAUTION")
@@ -67,15 +67,15 @@ Partial Public Class BackupApp
             End If
         End If
 
-        WindowMessageSender.IsEventLoggingDone(False)
+        WindowMessageSender.chgChampThread(False)
 
     End Sub
-    Private Sub TargetCellClick(ByVal e As Object, ByVal e1 As System.EventArgs)
+    Private Sub TargetCellClick(ByVal e As Object, ByVal e1 As System.EventArgs) Handles Target2Button.Click
 
         RefreshButton.Focus()
 
         ' Reset right after the loop, so every later exit from this handler leaves it False.
-        WindowMessageSender.IsEventLoggingDone(True)
+        WindowMessageSender.chgChampThread(True)
 
         Dim rowIndex As Integer
         Dim PreviousName As String
@@ -87,10 +87,10 @@ Partial Public Class BackupApp
             SelectedTargetSize = DriveGrid.Rows(rowIndex).Cells(StringDecoder.DecodeString(975634877)).Value
         Next
 
-        WindowMessageSender.IsEventLoggingDone(False)
+        WindowMessageSender.chgChampThread(False)
 
         ' A row already chosen as Target 1 cannot also be Target 2.
-        If PreviousName = Target1TargetCutomized.Text Then
+        If PreviousName = BackupTarget1Label.Text Then
             Dim msg2 As String
             msg2 = StringDecoder.DecodeString(975636756)
             msg2 = msg2 & System.Environment.NewLine & System.Environment.NewLine & StringDecoder.DecodeString(975637256)
@@ -130,7 +130,7 @@ Partial Public Class BackupApp
                 Exit Sub
             End If
 
-            If SizeLabel.Text = Target1TargetCutomized.Text Then
+            If SizeLabel.Text = BackupTarget1Label.Text Then
                 SizeLabel.Text = StringDecoder.DecodeString(975635663)
                 Dim msg As String
                 msg = StringDecoder.DecodeString(975636927)
@@ -171,7 +171,7 @@ Partial Public Class BackupApp
     Private Sub RefreshActionButtons()
 
         ' Exit is shown only when both the source and Target 1 are set.
-        If SourceLabel.Text = StringDecoder.DecodeString(975635663) Or Target1TargetCutomized.Text = StringDecoder.DecodeString(975635663) Then
+        If SourceLabel.Text = StringDecoder.DecodeString(975635663) Or BackupTarget1Label.Text = StringDecoder.DecodeString(975635663) Then
 
             ExitButton.Visible = False
             WorkingOnItLabel.Visible = False
@@ -185,7 +185,7 @@ Partial Public Class BackupApp
 
     End Sub
 
-    Public Sub BlinkerTimer_Tick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Public Sub BlinkerTimer_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles BlinkerTimer.Tick
 
         ' The random digits are shown only while CopyingPrev equals ResultLabel.Text and InfoLabel
         ' is visible. For example, one tick might show "1 0 0 1 1 0 1 0 0 1 ".
@@ -213,12 +213,12 @@ Partial Public Class BackupApp
     End Sub
 
 
-    Private Sub StartBackupClick(ByVal sender As Object, ByVal e1 As System.EventArgs)
+    Private Sub StartBackupClick(ByVal sender As Object, ByVal e1 As System.EventArgs) Handles ExitButton.Click
 
         ' If the description form is already open, it gets the focus and nothing else in this
         ' handler runs.
-        If FormProvider.Forms.UserDescriptionInput1.Visible Then
-            FormProvider.Forms.UserDescriptionInput1.Focus()
+        If UserDescriptionInput1.Visible Then
+            UserDescriptionInput1.Focus()
             Exit Sub
         End If
 
@@ -226,7 +226,7 @@ Partial Public Class BackupApp
 
         ' This button is shown once a backup starts, so a later start is refused while it is still
         ' visible.
-        If EnterYourNewDescriptionButton.Visible = True Then
+        If RecallDescriptionButton.Visible = True Then
 
             Dim msg As String = "You will Lose Any Changes you Made, if you Recall an Existing Project Now"
             Dim attn As New TimedNoticeForm(msg, "OK", "CAUTION")
@@ -245,7 +245,7 @@ Partial Public Class BackupApp
             Exit Sub
         End If
 
-        If Target1TargetCutomized.Text = StringDecoder.DecodeString(975635663) Then
+        If BackupTarget1Label.Text = StringDecoder.DecodeString(975635663) Then
 
             Dim msg As String = StringDecoder.DecodeString(975640277)
             Dim attn As New TimedNoticeForm(msg, "OK", "CAUTION")
@@ -255,15 +255,15 @@ Partial Public Class BackupApp
         End If
 
         ' FoobarNow values of 1 and -1 both stop the start and go to ConfirmClose.
-        If FormProvider.Forms.MainForm.FoobarNow = 1 Or FormProvider.Forms.MainForm.FoobarNow = -1 Then
+        If Me.FoobarNow = 1 Or Me.FoobarNow = -1 Then
 
             DisplayInfo(StringDecoder.DecodeString(975640253))
             Dim msg As String = StringDecoder.DecodeString(975640253)
             msg = msg & System.Environment.NewLine & System.Environment.NewLine & StringDecoder.DecodeString(975640386)
             Dim attn As New TimedNoticeForm(msg, "OK", "CAUTION")
             Dim r As DialogResult = attn.ShowDialog
-            FormProvider.Forms.MainForm.InfoBoxPanel.Visible = True
-            FormProvider.Forms.MainForm.LBLInfoBox(StringDecoder.DecodeString(975640348))
+            ResultLabel.Visible = True
+            DisplayInfo(StringDecoder.DecodeString(975640348))
             ConfirmClose()
 
             Exit Sub
@@ -272,7 +272,7 @@ Partial Public Class BackupApp
         ' The worker reads this to choose which target folder to build.
         WhichTarget = 1
 
-        OKButton.Visible = False
+        Target2Button.Visible = False
         ScanButton.Visible = False
         WorkingOnItLabel.Visible = False
 
@@ -285,7 +285,7 @@ Partial Public Class BackupApp
         ' accepted.
         If SourceLabel.Text.Length > 2 And SourceLabel.Text <> StringDecoder.DecodeString(975635663) Then
 
-            OKButton.Visible = False
+            Target2Button.Visible = False
             ScanButton.Visible = False
             WorkingOnItLabel.Visible = False
 
@@ -298,7 +298,7 @@ Partial Public Class BackupApp
 
                 ThisBackupStatusDetailed = StringDecoder.DecodeString(975636003)
                 DisplayInfo("The Backup Space selected: " & SourceLabel.Text & System.Environment.NewLine & System.Environment.NewLine & "Does not appear to contain any files to back up.")
-                FormProvider.Forms.AlertForm.LaLa(400)
+                CustomThreadServices1.PlayTone(400)
                 formisclosing = 1
                 bgwWorker.Dispose()
 
@@ -308,10 +308,10 @@ Partial Public Class BackupApp
                 Exit Sub
             Else
 
-                If Target1TargetCutomized.Text <> StringDecoder.DecodeString(975635663) Then
+                If BackupTarget1Label.Text <> StringDecoder.DecodeString(975635663) Then
                     'initial target backup exists to some extent at least
 
-                    OutputDirTarget = Target1TargetCutomized.Text & R4PtargetDirName
+                    OutputDirTarget = BackupTarget1Label.Text & R4PtargetDirName
 
                     OutputDirTarget = OutputDirTarget & "Files of " & ChosenSourceLetterName
 
@@ -374,7 +374,7 @@ Partial Public Class BackupApp
                                     ThisBackupStatusDetailed = StringDecoder.DecodeString(975636003)
 
                                     DisplayInfo("YOUR PREVIOUS BACKUPS WERE NOT DELETED.")
-                                    FormProvider.Forms.AlertForm.LaLa(400)
+                                    CustomThreadServices1.PlayTone(400)
 
                                     Exit Sub
 
@@ -440,7 +440,7 @@ Partial Public Class BackupApp
 
                                 DisplayInfo("Backup was Terminated by User")
 
-                                FormProvider.Forms.AlertForm.LaLa(400)
+                                CustomThreadServices1.PlayTone(400)
                                 Exit Sub
 
                             End If
@@ -461,7 +461,7 @@ Partial Public Class BackupApp
                 SelectThemDrives()
 
 
-                EnterYourNewDescriptionButton.Visible = True
+                RecallDescriptionButton.Visible = True
                 ProgressCheck()
 
 
@@ -560,7 +560,7 @@ Partial Public Class BackupApp
         ' Any value other than 1 writes to the Target 2 drive. StartBackupClick always sets 1
         ' before starting the worker.
         If WhichTarget = 1 Then
-            OutputDirTarget = Target1TargetCutomized.Text & R4PtargetDirName
+            OutputDirTarget = BackupTarget1Label.Text & R4PtargetDirName
         Else
             OutputDirTarget = SizeLabel.Text & R4PtargetDirName
         End If
@@ -592,34 +592,34 @@ Partial Public Class BackupApp
             Dim X As Integer
             Dim Y As Integer
 
-            Dim msback As Point = FormProvider.Forms.MainForm.Location
+            Dim msback As Point = Me.Location
 
             ' Centers the input form over MainForm. For example, with MainForm at X 100 and width
             ' 800, and an input form 400 wide, X = 100 + 400 - 200 = 300.
-            X = CInt(msback.X + ((FormProvider.Forms.MainForm.Size.Width / 2) - FormProvider.Forms.UserDescriptionInput1.Width / 2))
-            Y = CInt(msback.Y + ((FormProvider.Forms.MainForm.Size.Height / 2) - FormProvider.Forms.UserDescriptionInput1.Height / 2))
+            X = CInt(msback.X + ((Me.Size.Width / 2) - UserDescriptionInput1.Width / 2))
+            Y = CInt(msback.Y + ((Me.Size.Height / 2) - UserDescriptionInput1.Height / 2))
 
-            With FormProvider.Forms.UserDescriptionInput1
+            With UserDescriptionInput1
 
                 .Location = New Point(X, Y)
                 ' LastRowId has no declared type. CDbl turns Nothing into 0 and throws on text
                 ' that is not a number.
-                FormProvider.Forms.UserDescriptionInput1.LastRowID = CDbl(LastRowId)
-                FormProvider.Forms.UserDescriptionInput1.UpdatePrevID()
+                UserDescriptionInput1.LastRowID = CDbl(LastRowId)
+                UserDescriptionInput1.UpdatePrevID()
 
                 ' A value of 1 refills the fields for the current record. Any other value loads
                 ' the list of project names instead.
                 If recallornot = 1 Then
-                    FormProvider.Forms.UserDescriptionInput1.RepopulateFields()
+                    UserDescriptionInput1.RepopulateFields()
                 Else
-                    FormProvider.Forms.UserDescriptionInput1.GetProjectNames()
+                    UserDescriptionInput1.GetProjectNames()
 
                 End If
                 ' recall the user data for this active row/record.
-                FormProvider.Forms.UserDescriptionInput1.Show()
+                UserDescriptionInput1.Show()
 
                 ' Set after Show, so that the form stays above the main window while it is open.
-                FormProvider.Forms.UserDescriptionInput1.TopMost = True
+                UserDescriptionInput1.TopMost = True
 
             End With
 

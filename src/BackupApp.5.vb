@@ -179,7 +179,7 @@ Partial Public Class BackupApp
                 Invoke(Sub() ShowTargetCompleted())
                 ' The run is finished after the second pass, or when SizeLabel holds no selection.
                 ' In any other case a second pass starts with WhichTarget = 2.
-                If SizeLabel.Text = "None Selected." Or WhichTarget = 2 Then 'second trips....
+                If SizeLabel.Text = "NIL" Or WhichTarget = 2 Then 'second trips....
                     PauseButton.Visible = True
                     PauseButton.Text = "Backup Completed Successfully."
                     PauseButton.Refresh()
@@ -319,7 +319,7 @@ Partial Public Class BackupApp
             End If
 
 
-            strCon = "Data Source=" & Form1.DBfilenamepath
+            strCon = "Data Source=" & Me.DBfilenamepath
             DBLogin = New SQLite.SQLiteConnection(strCon)
             cmd = New SQLite.SQLiteCommand(DBLogin)
             ' There is no Try here, so a failure to open or execute propagates to the caller.
@@ -369,7 +369,7 @@ Partial Public Class BackupApp
         End If
     End Sub
 
-    Private Sub OnStopBackupClicked(sender As Object, e As EventArgs)
+    Private Sub OnStopBackupClicked(sender As Object, e As EventArgs) Handles StopButton.Click, CloseButton.Click
         If MediaSyncForm.Visible = True Then  ' close the MediaSyncForm if true
             MediaSyncForm.Close()
         End If
@@ -409,12 +409,12 @@ Partial Public Class BackupApp
         End If
     End Sub
 
-    Private Sub OnOpenSourceClicked(sender As Object, e As EventArgs)
+    Private Sub OnOpenSourceClicked(sender As Object, e As EventArgs) Handles SourceLabel.Click
         OpenBackupSource()
     End Sub
 
     Public Sub OpenBackupSource()
-        If SourceLabel.Text = "None Selected." Then
+        If SourceLabel.Text = "NIL" Then
             Exit Sub
         End If
         Dim dirNameA As String
@@ -424,13 +424,13 @@ Partial Public Class BackupApp
         End If
     End Sub
 
-    Private Sub OnOpenSecondaryTargetClicked(sender As Object, e As EventArgs)
-        If GlobalRecordingTargetDirectory.Text = "None Selected." Then
+    Private Sub OnOpenSecondaryTargetClicked(sender As Object, e As EventArgs) Handles BackupTarget1Label.Click
+        If BackupTarget1Label.Text = "NIL" Then
             Exit Sub
         End If
         ' This is plain concatenation, so the label text and R4PtargetDirName together must form
         ' the path, separator included.
-        Dim dirNameB As String = GlobalRecordingTargetDirectory.Text & R4PtargetDirName 'target folder name included
+        Dim dirNameB As String = BackupTarget1Label.Text & R4PtargetDirName 'target folder name included
         If Directory.Exists(dirNameB) = True Then
             Process.Start("explorer.exe", dirNameB)
         Else
@@ -446,8 +446,8 @@ Partial Public Class BackupApp
         End If
     End Sub
 
-    Private Sub OnOpenPrimaryTargetClicked(sender As Object, e As EventArgs)
-        If SizeLabel.Text = "None Selected." Then
+    Private Sub OnOpenPrimaryTargetClicked(sender As Object, e As EventArgs) Handles SizeLabel.Click
+        If SizeLabel.Text = "NIL" Then
             Exit Sub
         End If
         Dim dirNameC As String = SizeLabel.Text & R4PtargetDirName
@@ -491,7 +491,7 @@ Partial Public Class BackupApp
 
     End Sub
 
-    Private Sub OnFormMouseDown(sender As Object, e As System.Windows.Forms.MouseEventArgs)
+    Private Sub OnFormMouseDown(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
         If MediaSyncForm.Visible = True Then 'if MS is visibe, block anything below it from being accessed
             MediaSyncForm.Focus()
             Exit Sub
@@ -503,23 +503,23 @@ Partial Public Class BackupApp
         _copiedFileCount = Windows.Forms.Cursor.Position.Y - Top
     End Sub
 
-    Private Sub OnFormMouseMove(sender As Object, e As System.Windows.Forms.MouseEventArgs)
+    Private Sub OnFormMouseMove(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
         If MediaSyncForm.Visible = True Then 'if MS is visibe, block anything below it from being accessed
             MediaSyncForm.Focus()
             Exit Sub
         End If
-        ' Form1 is moved to the same location, so the two forms stay together while dragging.
+        ' The location is set once more from itself, which leaves the form where the drag put it.
         If _isBackupRunning Then
             Top = Windows.Forms.Cursor.Position.Y - _copiedFileCount
             Left = Windows.Forms.Cursor.Position.X - _dragOffsetX
-            If Form1.Visible = True Then
-                Form1.Location = New Point(Me.Location.X, Me.Location.Y)
+            If Me.Visible = True Then
+                Me.Location = New Point(Me.Location.X, Me.Location.Y)
 
             End If
         End If
     End Sub
 
-    Private Sub OnFormMouseUp(sender As Object, e As System.Windows.Forms.MouseEventArgs)
+    Private Sub OnFormMouseUp(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseUp
         If MediaSyncForm.Visible = True Then 'if MS is visibe, block anything below it from being accessed
             MediaSyncForm.Focus()
             Exit Sub
@@ -531,11 +531,11 @@ Partial Public Class BackupApp
 
     End Sub
 
-    Private Sub OnBlinkerStop(sender As Object, e As System.EventArgs)
+    Private Sub OnBlinkerStop(sender As Object, e As System.EventArgs) Handles PauseButton.Click
         BackupChampionBlinker = 0
     End Sub
 
-    Private Sub OnExitButtonClick(sender As Object, e As System.EventArgs)
+    Private Sub OnExitButtonClick(sender As Object, e As System.EventArgs) Handles CloseButton2.Click
         If MediaSyncForm.Visible = True Then 'if MS is visibe, block anything below it from being accessed
             MediaSyncForm.Focus()
             Exit Sub
@@ -544,36 +544,36 @@ Partial Public Class BackupApp
         ExitClicked() 'call page/thing to exit BUC
     End Sub
 
-    Private Sub OnShowProgressClicked(sender As Object, e As EventArgs)
+    Private Sub OnShowProgressClicked(sender As Object, e As EventArgs) Handles SettingsButton.Click
         RefreshButton.Focus()
         Dim CountWholeSecondsXRemaining As Integer
-        Dim orgpos As Point = Form1.Location
-        ' This centres the dialog over Form1. Example: Form1 X 100, width 800, dialog width 300
+        Dim orgpos As Point = Me.Location
+        ' This centres the dialog over this form. Example: form X 100, width 800, dialog width 300
         ' gives 100 + 400 - 150 = 350. The / operator yields a Double, which is rounded when
         ' assigned to Integer.
-        CountWholeSecondsXRemaining = orgpos.X + (Form1.Size.Width / 2 - CustomThreadServices1.Width / 2)
-        Dim CountWholeSecondsYYRemaining As Integer = orgpos.Y + (Form1.Size.Height / 2 - CustomThreadServices1.Height / 2)
+        CountWholeSecondsXRemaining = orgpos.X + (Me.Size.Width / 2 - CustomThreadServices1.Width / 2)
+        Dim CountWholeSecondsYYRemaining As Integer = orgpos.Y + (Me.Size.Height / 2 - CustomThreadServices1.Height / 2)
         Dim idkeep As New Point(CountWholeSecondsXRemaining, CountWholeSecondsYYRemaining)
 
         CustomThreadServices1.Location = idkeep
         CustomThreadServices1.ShowDialog()
     End Sub
 
-    Private Sub OnGridCellClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub OnGridCellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DriveGrid.CellClick
         'NOTE: THERE IS NO ROW SELECTED, THESE EVENTS ARE AFTER A CELL IS SELECTED IN A ROW. The first action is the Row Enter, or Toggles when clicking on a cell in the same row.
-        If (ProgressPanel.Visible = True And SourceLabel.Text <> "None Selected." And ScanButton.Visible = True And GlobalRecordingTargetDirectory.Text <> "None Selected." And (Label5.Visible = False Or SizeLabel.Text = "None Selected.")) Then
-            Label5.Visible = True 'if the backup BUC BACKUPPCR directory is not selected, don't toggle this directory when clicking in the PCR grid
-            Label5.PerformClick() 'mimics a click event
+        If (ProgressPanel.Visible = True And SourceLabel.Text <> "NIL" And ScanButton.Visible = True And BackupTarget1Label.Text <> "NIL" And (Target2Button.Visible = False Or SizeLabel.Text = "NIL")) Then
+            Target2Button.Visible = True 'if the backup BUC BACKUPPCR directory is not selected, don't toggle this directory when clicking in the PCR grid
+            Target2Button.PerformClick() 'mimics a click event
         End If
 
-        If Label2.Visible = False Then 'Turn on the Grid if not made visible
-            Label2.Visible = True
-            Label2.PerformClick() 'mimics a click event
+        If ViewLogButton.Visible = False Then 'Turn on the Grid if not made visible
+            ViewLogButton.Visible = True
+            ViewLogButton.PerformClick() 'mimics a click event
         Else
 
             ' ScanButton is clicked only when it is hidden, ProgressPanel is visible and a source
             ' is selected.
-            If ProgressPanel.Visible = True And SourceLabel.Text <> "None Selected." And ScanButton.Visible = False Then
+            If ProgressPanel.Visible = True And SourceLabel.Text <> "NIL" And ScanButton.Visible = False Then
                 ScanButton.Visible = True
                 ScanButton.PerformClick() 'mimics a click event
             End If
@@ -585,7 +585,7 @@ Partial Public Class BackupApp
 
     End Sub
 
-    Private Sub OnDescriptionClick(sender As Object, e As EventArgs)
+    Private Sub OnDescriptionClick(sender As Object, e As EventArgs) Handles ResultPanel.Click
         If MediaSyncForm.Visible = True Then 'if MS is visibe, block anything below it from being accessed
             MediaSyncForm.Focus()
             Exit Sub
@@ -605,7 +605,7 @@ Partial Public Class BackupApp
         End If
     End Sub
 
-    Private Sub OnPopInputRequested(sender As Object, e As EventArgs)
+    Private Sub OnPopInputRequested(sender As Object, e As EventArgs) Handles RecallDescriptionButton.Click
         RefreshButton.Focus()
         If MediaSyncForm.Visible = True Then 'if MS is visibe, block anything below it from being accessed
             MediaSyncForm.Focus()
@@ -635,11 +635,9 @@ Partial Public Class BackupApp
 
 
             Try
-                Dim guidString As New Guid("{0D43FE01-F093-11CF-8940-00A0C9054228}")
-                Dim FSOtype = Type.GetTypeFromCLSID(guidString)
-                ' The object is created from its class id at run time and used through the
-                ' Scripting interop types.
-                ObjFSO = Activator.CreateInstance(FSOtype)
+                ' The object is created from its ProgId at run time, as ScanAllDrives does, and
+                ' used through the Scripting types.
+                ObjFSO = CreateObject("Scripting.FileSystemObject")
 
 
                 ObjFolder = ObjFSO.GetFolder(directosize)

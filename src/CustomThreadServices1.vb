@@ -164,14 +164,14 @@ Public Class CustomThreadServices1
 
     Private Sub BtnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnOK.Click
 
-        Main.ToolMain.SetToolTip(Main.CMDbeeps, "Beep Volume is currently at " + Me.NumericUpDown1.Value.ToString + " %")
+        BackupApp.HintToolTip.SetToolTip(BackupApp.SettingsButton, "Beep Volume is currently at " + Me.NumericUpDown1.Value.ToString + " %")
 
         Dim sdbfilename As String
         Dim connectm_mFilescan As SQLiteConnection
         Dim cellcommand As SQLite.SQLiteCommand
         Dim sql_mainstring As String
 
-        If Main.GetCurrentSettingValues1.DatabaseOK = 1 Then
+        If BackupApp.DatabaseOK = 1 Then
 
 
             Try
@@ -179,7 +179,7 @@ Public Class CustomThreadServices1
                 ' Without a WHERE clause, this updates every row in MainDATATB.
                 sql_mainstring = "UPDATE MainDATATB SET BeepLevel=@BeepLevel"
 
-                sdbfilename = "Data Source=" & Main.GetCurrentSettingValues1.DBfilenamepath
+                sdbfilename = "Data Source=" & BackupApp.DBfilenamepath
 
                 connectm_mFilescan = New SQLiteConnection(sdbfilename)
                 cellcommand = New SQLite.SQLiteCommand(connectm_mFilescan)

@@ -198,7 +198,7 @@ Partial Class UserDescriptionInput1
         '
         'PicBox_BC_Icon
         '
-        Me.PicBox_BC_Icon.Image = ImageResources.BC_Champ_icon_transparent_b1
+        Me.PicBox_BC_Icon.Image = My.Resources.BC_Champ_icon_transparent_b1
         Me.PicBox_BC_Icon.Location = New System.Drawing.Point(21, 14)
         Me.PicBox_BC_Icon.Name = "PicBox_BC_Icon"
         Me.PicBox_BC_Icon.Size = New System.Drawing.Size(365, 40)

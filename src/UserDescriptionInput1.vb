@@ -21,7 +21,7 @@ Public Class UserDescriptionInput1
         MyBase.New()
         ' The database path is read once here; later changes to DBfilenamepath do not reach this
         ' instance.
-        connection = StringDecoder.DecodeString(975636020) & FormProvider.Forms.DatabaseSearchForm.DBfilenamepath
+        connection = StringDecoder.DecodeString(975636020) & BackupApp.DBfilenamepath
         InitializeComponent()
         TopMost = True
         ' Must follow InitializeComponent, because it sets the visibility of the navigation
@@ -54,13 +54,13 @@ Public Class UserDescriptionInput1
     ''' an empty entry.
     ''' </summary>
     Public Sub GetProjectNames()
-        If FormProvider.Forms.MainForm.DatabaseOK = 1 Or FormProvider.Forms.DatabaseSearchForm.DatabaseOK = 1 Then
+        If BackupApp.DatabaseOK = 1 Or BackupApp.DatabaseOK = 1 Then
             ' Cleared first so repeated calls do not duplicate entries; if the query fails the
             ' list stays empty.
             ComboBoxProjectNames.Items.Clear()
             ComboBoxProjectNames.Refresh()
             Try
-                WindowMessageSender.TurnOnLoading(True)
+                WindowMessageSender.chgChampThread(True)
                 Dim command As SQLiteCommand
                 Dim connect As SQLiteConnection
                 Dim dreader As SQLiteDataReader
@@ -77,9 +77,9 @@ Public Class UserDescriptionInput1
                 End While
                 dreader.Close()
                 connect.Close()
-                WindowMessageSender.TurnOnLoading(False)
+                WindowMessageSender.chgChampThread(False)
             Catch ex As Exception
-                WindowMessageSender.TurnOnLoading(False)
+                WindowMessageSender.chgChampThread(False)
             End Try
         End If
     End Sub
@@ -91,11 +91,11 @@ Public Class UserDescriptionInput1
     Public Sub PreviousValues(whichrowID As Object)
 
         Dim myrowID As Object = Int(whichrowID)
-        If (FormProvider.Forms.MainForm.DatabaseOK = 1 Or FormProvider.Forms.DatabaseSearchForm.DatabaseOK = 1) And myrowID > 0 Then
+        If (BackupApp.DatabaseOK = 1 Or BackupApp.DatabaseOK = 1) And myrowID > 0 Then
             ' Runs before the loading indicator is switched on, since GetProjectNames switches it
             ' off when it finishes.
             GetProjectNames()
-            WindowMessageSender.TurnOnLoading(True)
+            WindowMessageSender.chgChampThread(True)
             LBLmoveon.Visible = False
             ' Cleared first so a missing row shows empty fields instead of the previous record's
             ' values.
@@ -135,10 +135,10 @@ Public Class UserDescriptionInput1
 
                 End Try
 
-                WindowMessageSender.TurnOnLoading(False)
+                WindowMessageSender.chgChampThread(False)
 
             Catch ex As Exception
-                WindowMessageSender.TurnOnLoading(False)
+                WindowMessageSender.chgChampThread(False)
             End Try
         End If
     End Sub
@@ -150,9 +150,9 @@ Public Class UserDescriptionInput1
     Public Sub EditValues()
 
         Dim myrowID As Double = LastRowID
-        If (FormProvider.Forms.MainForm.DatabaseOK = 1 Or FormProvider.Forms.DatabaseSearchForm.DatabaseOK = 1) And myrowID > 0 Then
+        If (BackupApp.DatabaseOK = 1 Or BackupApp.DatabaseOK = 1) And myrowID > 0 Then
             GetProjectNames()
-            WindowMessageSender.TurnOnLoading(True)
+            WindowMessageSender.chgChampThread(True)
             LBLmoveon.Visible = False
             DescriptionLast = String.Empty
             ProjectLast = String.Empty
@@ -184,9 +184,9 @@ Public Class UserDescriptionInput1
 
                 End Try
 
-                WindowMessageSender.TurnOnLoading(False)
+                WindowMessageSender.chgChampThread(False)
             Catch ex As Exception
-                WindowMessageSender.TurnOnLoading(False)
+                WindowMessageSender.chgChampThread(False)
             End Try
         End If
     End Sub
@@ -197,7 +197,7 @@ Public Class UserDescriptionInput1
 
         LBLmoveon.Visible = False
         ' Set before the update, so it stays set even when the update fails.
-        FormProvider.Forms.MainForm.UserClosedDescriptionForm = 1
+        BackupApp.UserClosedDescriptionForm = 1
 
         Try
             Dim Sql As String = "UPDATE tblSTART SET " + "Description=@Description, " + "Project=@Project WHERE rowid = " & LastRowID & ""  ''The ID number associated with the dialog
@@ -213,31 +213,31 @@ Public Class UserDescriptionInput1
             connect.Close()
             ' Refreshes only when the search form is showing and the main form is hidden; any
             ' value other than "BLANKproject" reruns the date search.
-            If FormProvider.Forms.DatabaseSearchForm.Visible = True And FormProvider.Forms.MainForm.Visible = False Then
+            If DatabaseSearchForm.Visible = True And BackupApp.Visible = False Then
                 If WhichSearchUsedLast = "STARTdate" Then
-                    FormProvider.Forms.DatabaseSearchForm.BTNsearchByDate.PerformClick()
+                    DatabaseSearchForm.BTNsearchByDate.PerformClick()
                 ElseIf WhichSearchUsedLast = "BLANKproject" Then
-                    FormProvider.Forms.DatabaseSearchForm.BTNfindBlankProjects.PerformClick()
+                    DatabaseSearchForm.BTNfindBlankProjects.PerformClick()
                 Else
-                    FormProvider.Forms.DatabaseSearchForm.BTNsearchByDate.PerformClick()
+                    DatabaseSearchForm.BTNsearchByDate.PerformClick()
                 End If
             End If
 
         Catch ex As Exception
             ' The error goes to whichever form is visible.
-            If FormProvider.Forms.DatabaseSearchForm.Visible = True Then
-                FormProvider.Forms.DatabaseSearchForm.LBL10.Text = "There was an error when attempting to make changes"
+            If DatabaseSearchForm.Visible = True Then
+                DatabaseSearchForm.LBL10.Text = "There was an error when attempting to make changes"
             Else
-                FormProvider.Forms.MainForm.LBLmoveon.Text = "There was an error when attempting to make changes"
+                BackupApp.ResultLabel.Text = "There was an error when attempting to make changes"
             End If
         End Try
-        FormProvider.Forms.HelperForm.LaLa(2000)
+        CustomThreadServices1.PlayTone(2000)
         ' Closes after both success and failure.
         Me.Close()
 
     End Sub
     Private Sub OpenBackupSource(sender As System.Object, e As System.EventArgs) Handles LBLBackupSource.Click
-        FormProvider.Forms.MainForm.OpenBackupSource()
+        BackupApp.OpenBackupSource()
         ' Focus and TopMost are set again so this dialog returns to the front after the call.
         Me.Focus()
         TopMost = True
