@@ -1,0 +1,30 @@
+Imports System.Data.SQLite
+Imports BackupChampion
+
+Public Class StartTests
+
+    <Fact>
+    Public Sub ShowingTheWindowOpensTheDatabaseAndListsTheRootDriveBeforeTheHiddenText()
+        Ui.Run(Sub()
+                   Dim window As BackupApp = BackupChampion.My.MyProject.Forms.BackupApp
+                   Try
+                       window.Show()
+                       Dim stopped = Assert.Throws(Of MissingMemberException)(Sub() Ui.Pump(Function() False))
+
+                       Assert.Contains("975642090", stopped.Message)
+                       Assert.Equal(1S, window.DatabaseOK)
+                       Using connect As New SQLiteConnection("Data Source=" & window.DBfilenamepath)
+                           connect.Open()
+                           Using command As New SQLiteCommand("SELECT group_concat(name) FROM (SELECT name FROM sqlite_master WHERE type = 'table' ORDER BY name)", connect)
+                               Assert.Equal("MainDATATB,tblSTART", command.ExecuteScalar())
+                           End Using
+                       End Using
+                       Dim drives = window.DriveGrid.Rows.Cast(Of DataGridViewRow)().Select(Function(row) CStr(row.Cells("DriveLetterCollection").Value))
+                       Assert.Contains("/", drives)
+                   Finally
+                       window.Dispose()
+                   End Try
+               End Sub)
+    End Sub
+
+End Class
