@@ -1,4 +1,3 @@
-Imports System.Data.SQLite
 Imports System.Diagnostics
 Imports BackupChampion
 
@@ -47,12 +46,7 @@ Public Class BackupRunTests
                        Next
                        Assert.Equal(2, window.WhichTarget)
                        Assert.Equal("Backup Completed Successfully.", window.PauseButton.Text)
-                       Using connect As New SQLiteConnection("Data Source=" & window.DBfilenamepath)
-                           connect.Open()
-                           Using command As New SQLiteCommand("SELECT max(rowid) FROM tblSTART", connect)
-                               Assert.Equal(command.ExecuteScalar(), window.LastRowId)
-                           End Using
-                       End Using
+                       Assert.Equal(Ui.Query(window, "SELECT max(rowid) FROM tblSTART"), window.LastRowId)
                    Finally
                        Ui.CloseWindow()
                        Directory.Delete(root, True)

@@ -1,4 +1,3 @@
-Imports System.Data.SQLite
 Imports System.Diagnostics
 Imports System.Runtime.InteropServices
 Imports BackupChampion
@@ -18,12 +17,7 @@ Public Class DialogTests
                        End Using
 
                        Assert.Contains("50 %", window.HintToolTip.GetToolTip(window.SettingsButton))
-                       Using connect As New SQLiteConnection("Data Source=" & window.DBfilenamepath)
-                           connect.Open()
-                           Using command As New SQLiteCommand("SELECT BeepLevel FROM MainDATATB", connect)
-                               Assert.Equal("50", command.ExecuteScalar())
-                           End Using
-                       End Using
+                       Assert.Equal("50", Ui.Query(window, "SELECT BeepLevel FROM MainDATATB"))
                    Finally
                        Ui.CloseWindow()
                    End Try

@@ -1,4 +1,3 @@
-Imports System.Data.SQLite
 Imports BackupChampion
 
 Public Class StartTests
@@ -13,12 +12,7 @@ Public Class StartTests
 
                        Assert.Contains("975642090", stopped.Message)
                        Assert.Equal(1S, window.DatabaseOK)
-                       Using connect As New SQLiteConnection("Data Source=" & window.DBfilenamepath)
-                           connect.Open()
-                           Using command As New SQLiteCommand("SELECT group_concat(name) FROM (SELECT name FROM sqlite_master WHERE type = 'table' ORDER BY name)", connect)
-                               Assert.Equal("MainDATATB,tblSTART", command.ExecuteScalar())
-                           End Using
-                       End Using
+                       Assert.Equal("MainDATATB,tblSTART", Ui.Query(window, "SELECT group_concat(name) FROM (SELECT name FROM sqlite_master WHERE type = 'table' ORDER BY name)"))
                        Dim drives = window.DriveGrid.Rows.Cast(Of DataGridViewRow)().Select(Function(row) CStr(row.Cells("DriveLetterCollection").Value))
                        Assert.Contains("/", drives)
                    Finally

@@ -100,6 +100,18 @@ Friend NotInheritable Class Ui
                                                     End Sub)
     End Function
 
+    ''' <summary>
+    ''' The first value that the SQL gives from the window's database.
+    ''' </summary>
+    Friend Shared Function Query(ByVal window As BackupApp, ByVal sql As String) As Object
+        Using connect As New System.Data.SQLite.SQLiteConnection("Data Source=" & window.DBfilenamepath)
+            connect.Open()
+            Using command As New System.Data.SQLite.SQLiteCommand(sql, connect)
+                Return command.ExecuteScalar()
+            End Using
+        End Using
+    End Function
+
     Friend Shared Function TempFolder() As String
         Dim folder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(folder)
