@@ -153,9 +153,9 @@ Partial Public Class BackupApp
                     End If
                     ' This keeps a drive with a little content from showing as zero used.
                     If mTotalSpace > 0 And mTotalSpace < 0.01 Then mTotalSpace = 0.01
-                    ' A format with only "#" digits and no decimal point rounds to a whole number
-                    ' before it is converted back to Decimal, so 3.6 becomes 4.
-                    mTotalSpace = mTotalSpace.ToString("#######")
+                    ' The format keeps up to two decimals before the text is converted back to
+                    ' Decimal, so 3.456 becomes 3.46 and the floor above still shows as 0.01.
+                    mTotalSpace = mTotalSpace.ToString("######0.##")
                 End If
 
                 dUsedSpace = drive.TotalSize - drive.AvailableFreeSpace
@@ -213,7 +213,7 @@ Partial Public Class BackupApp
         Me.DriveGrid.AlternatingRowsDefaultCellStyle.WrapMode = DataGridViewTriState.[False]
         DriveGrid.EditMode = DataGridViewEditMode.EditProgrammatically
 
-        For i As Integer = 1 To DriveGrid.Rows.Count - 1
+        For i As Integer = 1 To DriveGrid.Columns.Count - 1
             If i < 3 Then
                 DriveGrid.Columns(i).DefaultCellStyle.WrapMode = DataGridViewTriState.True
                 DriveGrid.Columns(i).AutoSizeMode = DataGridViewAutoSizeColumnMode.DisplayedCells
@@ -502,7 +502,7 @@ chicken:
             End If
         End If
 
-        If SizeLabel.Text = BackupTarget1Label.Text Then
+        If SizeLabel.Text = BackupTarget1Label.Text And SizeLabel.Text <> "NIL" Then
             SizeLabel.Text = "NIL"
             Dim letter1 As String = StringDecoder.DecodeString(975637423)
             letter1 = letter1 & Environment.NewLine & Environment.NewLine & StringDecoder.DecodeString(975637256)
@@ -525,7 +525,7 @@ chicken:
             If freeGb > 9 Then
                 freeGb = Int(freeGb)
             Else
-                freeGb = freeGb.ToString("#######")
+                freeGb = freeGb.ToString("######0")
             End If
             DriveFreeSpaceFormatted = freeGb
         Catch ex As Exception

@@ -431,17 +431,32 @@ Partial Public Class BackupApp
                             If r2 = Windows.Forms.DialogResult.Yes Then
                                 DisplayInfo("Deleting Prior Backup file(s)")
 
-                                If Directory.Exists(OutputDirTarget) Then
-                                    Directory.Delete(OutputDirTarget, True)
-                                End If
+                                Try
+                                    If Directory.Exists(OutputDirTarget) Then
+                                        Directory.Delete(OutputDirTarget, True)
+                                    End If
+                                Catch ex As Exception
+
+                                    formisclosing = 1
+                                    InfoLabel.Visible = False
+                                    CloseButton.Visible = False
+                                    StopButton.Visible = False
+                                    BackButton.Visible = True
+                                    CopyProgressTimer.Enabled = False
+
+                                    ThisBackupStatusDetailed = StringDecoder.DecodeString(975636003)
+
+                                    DisplayInfo("YOUR PREVIOUS BACKUPS WERE NOT DELETED.")
+                                    CustomThreadServices1.PlayTone(400)
+
+                                    Exit Sub
+
+                                End Try
                             Else
 
-                                ThisBackupStatusDetailed = "This Set of Files has already been backed up"
-
-                                DisplayInfo("Backup was Terminated by User")
-
-                                CustomThreadServices1.PlayTone(400)
-                                Exit Sub
+                                ' Target 2 keeps its earlier backup, and the run goes on to Target 1
+                                ' alone, whose earlier backup may already have been deleted above.
+                                SizeLabel.Text = "NIL"
 
                             End If
 
@@ -560,9 +575,9 @@ Partial Public Class BackupApp
         ' Any value other than 1 writes to the Target 2 drive. StartBackupClick always sets 1
         ' before starting the worker.
         If WhichTarget = 1 Then
-            OutputDirTarget = BackupTarget1Label.Text & R4PtargetDirName
+            OutputDirTarget = Invoke(Function() BackupTarget1Label.Text) & R4PtargetDirName
         Else
-            OutputDirTarget = SizeLabel.Text & R4PtargetDirName
+            OutputDirTarget = Invoke(Function() SizeLabel.Text) & R4PtargetDirName
         End If
 
         ' This path must be built exactly as in StartBackupClick, or the existence and size checks
@@ -580,7 +595,7 @@ Partial Public Class BackupApp
 
         Me.Invoke(New UiCallback(AddressOf PECDR))
 
-        CopyDirectory(SourceLabel.Text, OutputDirTarget)
+        CopyDirectory(Invoke(Function() SourceLabel.Text), OutputDirTarget)
 
         FirstMediaFileFound = 0
     End Sub

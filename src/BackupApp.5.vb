@@ -278,7 +278,7 @@ Partial Public Class BackupApp
                     ResultLabel.Refresh()
                 Else
                     If whattodisplay.ToString.ToLower.Contains("champion") = True Then
-                        ResultLabel.Text = whattodisplay & Environment.NewLine & "None of the files or folders selected will be backed up until you resolve the issue." & Environment.NewLine & DefaultText
+                        ResultLabel.Text = whattodisplay & Environment.NewLine & DefaultText
 
                         Thread.Sleep(200)
                         ResultLabel.ForeColor = Color.Yellow
@@ -290,7 +290,7 @@ Partial Public Class BackupApp
                         ResultLabel.ForeColor = Color.WhiteSmoke
                         ResultLabel.Refresh()
                     Else
-                        ResultLabel.Text = whattodisplay & Environment.NewLine & "None of the files or folders selected will be backed up until you resolve the issue." & Environment.NewLine & DefaultText
+                        ResultLabel.Text = whattodisplay & Environment.NewLine & DefaultText
                     End If
                 End If
         End Select
@@ -322,13 +322,17 @@ Partial Public Class BackupApp
             strCon = "Data Source=" & Me.DBfilenamepath
             DBLogin = New SQLite.SQLiteConnection(strCon)
             cmd = New SQLite.SQLiteCommand(DBLogin)
-            ' There is no Try here, so a failure to open or execute propagates to the caller.
-            DBLogin.Open() 'Initiate connection to the db
-            cmd.Connection = DBLogin
+            ' There is no Catch here, so a failure to open or execute propagates to the caller
+            ' once the connection is closed.
+            Try
+                DBLogin.Open() 'Initiate connection to the db
+                cmd.Connection = DBLogin
 
-            cmd.CommandText = strSQL
-            cmd.ExecuteNonQuery()
-            DBLogin.Close()
+                cmd.CommandText = strSQL
+                cmd.ExecuteNonQuery()
+            Finally
+                DBLogin.Close()
+            End Try
         End If
     End Sub
 
@@ -664,9 +668,9 @@ Partial Public Class BackupApp
                     ' Flags 0 excludes media changes in a drive already present and network
                     ' volumes.
                     If volume.dbcv_flags = 0 Then
-                        ' Only a mask with exactly one bit set matches, and bits 0 to 20 map to
-                        ' letters A to U. Example: mask 8 is 2^3, which gives Chr(68), D.
-                        For bitIndex As Integer = 0 To 20
+                        ' Only a mask with exactly one bit set matches, and bits 0 to 25 map to
+                        ' letters A to Z. Example: mask 8 is 2^3, which gives Chr(68), D.
+                        For bitIndex As Integer = 0 To 25
                             If Math.Pow(2, bitIndex) = volume.dbcv_unitmask Then
                                 Dim driveName As String = Chr(65 + bitIndex) & StringDecoder.DecodeString(975641506)
                                 DisplayInfo(StringDecoder.DecodeString(975641515) & driveName.ToString & StringDecoder.DecodeString(975641486))
@@ -680,7 +684,7 @@ Partial Public Class BackupApp
                 If removedDeviceType = 2 Then 'DBT_DEVTYP_VOLUME
                     Dim removedVolume As VolumeBroadcastHeader = CType(Marshal.PtrToStructure(M.LParam, GetType(VolumeBroadcastHeader)), VolumeBroadcastHeader)
                     If removedVolume.dbcv_flags = 0 Then
-                        For removedBitIndex As Integer = 0 To 20
+                        For removedBitIndex As Integer = 0 To 25
                             If Math.Pow(2, removedBitIndex) = removedVolume.dbcv_unitmask Then
                                 Dim removedDriveName As String = Chr(65 + removedBitIndex) & StringDecoder.DecodeString(975641506)
                                 DisplayInfo(StringDecoder.DecodeString(975641515) & removedDriveName.ToString & StringDecoder.DecodeString(975640676))

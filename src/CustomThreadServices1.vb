@@ -167,7 +167,7 @@ Public Class CustomThreadServices1
         BackupApp.HintToolTip.SetToolTip(BackupApp.SettingsButton, "Beep Volume is currently at " + Me.NumericUpDown1.Value.ToString + " %")
 
         Dim sdbfilename As String
-        Dim connectm_mFilescan As SQLiteConnection
+        Dim connectm_mFilescan As SQLiteConnection = Nothing
         Dim cellcommand As SQLite.SQLiteCommand
         Dim sql_mainstring As String
 
@@ -192,7 +192,7 @@ Public Class CustomThreadServices1
                 connectm_mFilescan.Close()
 
             Catch ex As Exception
-
+                If connectm_mFilescan IsNot Nothing Then connectm_mFilescan.Close()
             End Try
 
         End If

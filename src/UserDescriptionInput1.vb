@@ -59,11 +59,11 @@ Public Class UserDescriptionInput1
             ' list stays empty.
             ComboBoxProjectNames.Items.Clear()
             ComboBoxProjectNames.Refresh()
+            Dim connect As SQLiteConnection = Nothing
+            Dim dreader As SQLiteDataReader = Nothing
             Try
                 WindowMessageSender.chgChampThread(True)
                 Dim command As SQLiteCommand
-                Dim connect As SQLiteConnection
-                Dim dreader As SQLiteDataReader
                 Dim Sql As String = "SELECT Project FROM tblSTART GROUP BY Project "
                 connect = New SQLiteConnection(connection)
                 command = New SQLiteCommand(connect)
@@ -79,6 +79,8 @@ Public Class UserDescriptionInput1
                 connect.Close()
                 WindowMessageSender.chgChampThread(False)
             Catch ex As Exception
+                If dreader IsNot Nothing Then dreader.Close()
+                If connect IsNot Nothing Then connect.Close()
                 WindowMessageSender.chgChampThread(False)
             End Try
         End If
@@ -101,10 +103,10 @@ Public Class UserDescriptionInput1
             ' values.
             DescriptionLast = String.Empty
             ProjectLast = String.Empty
+            Dim connect As SQLiteConnection = Nothing
+            Dim dreader As SQLiteDataReader = Nothing
             Try
                 Dim command As SQLiteCommand
-                Dim connect As SQLiteConnection
-                Dim dreader As SQLiteDataReader
                 Dim Sql As String = String.Empty
                 Sql = "SELECT Description, Project FROM tblSTART WHERE rowid = " & myrowID
                 connect = New SQLiteConnection(connection)
@@ -138,6 +140,11 @@ Public Class UserDescriptionInput1
                 WindowMessageSender.chgChampThread(False)
 
             Catch ex As Exception
+                If dreader IsNot Nothing Then dreader.Close()
+                If connect IsNot Nothing Then connect.Close()
+                ' The browsed record could not be read, so its fields show empty.
+                DescriptionTextBox1.Text = DescriptionLast
+                ComboBoxProjectNames.Text = ProjectLast
                 WindowMessageSender.chgChampThread(False)
             End Try
         End If
@@ -156,10 +163,10 @@ Public Class UserDescriptionInput1
             LBLmoveon.Visible = False
             DescriptionLast = String.Empty
             ProjectLast = String.Empty
+            Dim connect As SQLiteConnection = Nothing
+            Dim dreader As SQLiteDataReader = Nothing
             Try
                 Dim command As SQLiteCommand
-                Dim connect As SQLiteConnection
-                Dim dreader As SQLiteDataReader
                 Dim Sql As String = String.Empty
                 Sql = "SELECT Description, Project FROM tblSTART WHERE rowid = " & myrowID
                 connect = New SQLiteConnection(connection)
@@ -186,6 +193,8 @@ Public Class UserDescriptionInput1
 
                 WindowMessageSender.chgChampThread(False)
             Catch ex As Exception
+                If dreader IsNot Nothing Then dreader.Close()
+                If connect IsNot Nothing Then connect.Close()
                 WindowMessageSender.chgChampThread(False)
             End Try
         End If
@@ -199,9 +208,10 @@ Public Class UserDescriptionInput1
         ' Set before the update, so it stays set even when the update fails.
         BackupApp.UserClosedDescriptionForm = 1
 
+        Dim connect As SQLiteConnection = Nothing
         Try
             Dim Sql As String = "UPDATE tblSTART SET " + "Description=@Description, " + "Project=@Project WHERE rowid = " & LastRowID & ""  ''The ID number associated with the dialog
-            Dim connect As New SQLiteConnection(connection)
+            connect = New SQLiteConnection(connection)
             Dim command As New SQLiteCommand(connect)
             connect.Open()
             command.Connection = connect
@@ -224,6 +234,7 @@ Public Class UserDescriptionInput1
             End If
 
         Catch ex As Exception
+            If connect IsNot Nothing Then connect.Close()
             ' The error goes to whichever form is visible.
             If DatabaseSearchForm.Visible = True Then
                 DatabaseSearchForm.LBL10.Text = "There was an error when attempting to make changes"

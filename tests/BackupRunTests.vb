@@ -135,6 +135,7 @@ Public Class BackupRunTests
         Assert.Equal(20D, BackupApp.DriveFreeSpaceFormatted(20.8D * gigabyte))
         Assert.Equal(5D, BackupApp.DriveFreeSpaceFormatted(4.6D * gigabyte))
         Assert.Equal(9D, BackupApp.DriveFreeSpaceFormatted(9D * gigabyte))
+        Assert.Equal(0D, BackupApp.DriveFreeSpaceFormatted(0.3D * gigabyte))
         Assert.Equal(-1, BackupApp.DriveFreeSpaceFormatted("not a number"))
     End Sub
 

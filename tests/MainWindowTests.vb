@@ -50,6 +50,25 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub SelectionCheckTakesASourceWithBothTargetsUnsetWithoutANotice()
+        Ui.Run(Sub()
+                   Dim window = Ui.ShownWindow()
+                   Dim messages As New List(Of String)
+                   Try
+                       window.SourceLabel.Text = "/"
+                       Using Ui.AnswerNotices(DialogResult.OK, messages)
+                           Ui.Raise(window, GetType(BackupApp), "ValidateSelection", window)
+                       End Using
+
+                       Assert.Empty(messages)
+                       Assert.Equal("/", window.SourceLabel.Text)
+                   Finally
+                       Ui.CloseWindow()
+                   End Try
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub CloseButtonRefusesWhileStopIsShownAndOtherwiseClosesOnlyOnYes()
         Ui.Run(Sub()
                    Dim window = Ui.ShownWindow()

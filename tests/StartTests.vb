@@ -15,6 +15,8 @@ Public Class StartTests
                        Assert.Equal("MainDATATB,tblSTART", Ui.Query(window, "SELECT group_concat(name) FROM (SELECT name FROM sqlite_master WHERE type = 'table' ORDER BY name)"))
                        Dim drives = window.DriveGrid.Rows.Cast(Of DataGridViewRow)().Select(Function(row) CStr(row.Cells("DriveLetterCollection").Value))
                        Assert.Contains("/", drives)
+                       Assert.Equal(DataGridViewAutoSizeColumnMode.DisplayedCells, window.DriveGrid.Columns(2).AutoSizeMode)
+                       Assert.Equal(DataGridViewAutoSizeColumnMode.Fill, window.DriveGrid.Columns(8).AutoSizeMode)
                    Finally
                        window.Dispose()
                    End Try
