@@ -177,12 +177,12 @@ Partial Public Class BackupApp
                 'the previous directory bytecount equals the current directory bytecount, so we're done!
                 ThisBackupStatusDetailed = "Backup completed Successfully."
                 Invoke(Sub() ShowTargetCompleted())
-                ' The run is finished after the second pass, or when SizeLabel holds no selection.
-                ' In any other case a second pass starts with WhichTarget = 2.
-                If SizeLabel.Text = "NIL" Or WhichTarget = 2 Then 'second trips....
-                    PauseButton.Visible = True
-                    PauseButton.Text = "Backup Completed Successfully."
-                    PauseButton.Refresh()
+                ' The run is finished after the second pass, or when BackupTarget2Label holds no
+                ' selection. In any other case a second pass starts with WhichTarget = 2.
+                If BackupTarget2Label.Text = "NIL" Or WhichTarget = 2 Then 'second trips....
+                    BackupSuccessButton.Visible = True
+                    BackupSuccessButton.Text = "Backup Completed Successfully."
+                    BackupSuccessButton.Refresh()
                     CopyProgressTimer.Enabled = False
                     PrimaryPercentLabel.Text = 0
                     PrimaryProgressBar.Value = 0
@@ -191,7 +191,7 @@ Partial Public Class BackupApp
 
                     CloseButton.Visible = False
                     StopButton.Visible = False
-                    BackButton.Visible = True
+                    ScanDrivesButton.Visible = True
 
                     DisplayInfo("Backup completed Successfully.")
                     Invoke(Sub() ShowBackupFinished())
@@ -350,10 +350,10 @@ Partial Public Class BackupApp
                 System.Windows.Forms.Application.DoEvents()
                 CustomThreadServices1.PlayTone(1000)
                 CustomThreadServices1.PlayTone(2000)
-                If PauseButton.BackColor = Color.Lime Then
-                    PauseButton.BackColor = Color.Cornsilk
+                If BackupSuccessButton.BackColor = Color.Lime Then
+                    BackupSuccessButton.BackColor = Color.Cornsilk
                 Else
-                    PauseButton.BackColor = Color.Lime
+                    BackupSuccessButton.BackColor = Color.Lime
                 End If
                 If BackupChampionBlinker = 1 Then
                     iCount = iCount + 1
@@ -364,12 +364,12 @@ Partial Public Class BackupApp
                 End If
             End While
 
-            ' Both paths leave PauseButton blank with a Lime background.
-            PauseButton.Text = String.Empty
-            PauseButton.BackColor = Color.Lime
+            ' Both paths leave BackupSuccessButton blank with a Lime background.
+            BackupSuccessButton.Text = String.Empty
+            BackupSuccessButton.BackColor = Color.Lime
         Else
-            PauseButton.Text = String.Empty
-            PauseButton.BackColor = Color.Lime
+            BackupSuccessButton.Text = String.Empty
+            BackupSuccessButton.BackColor = Color.Lime
         End If
     End Sub
 
@@ -404,7 +404,7 @@ Partial Public Class BackupApp
                 bgwWorker.Dispose() 'helps remove errant/frozen threads that won't quit
                 CloseButton.Visible = False
                 StopButton.Visible = False
-                BackButton.Visible = True
+                ScanDrivesButton.Visible = True
                 CopyProgressTimer.Enabled = False
             Catch backupThreadClose As Exception
 
@@ -450,11 +450,11 @@ Partial Public Class BackupApp
         End If
     End Sub
 
-    Private Sub OnOpenPrimaryTargetClicked(sender As Object, e As EventArgs) Handles SizeLabel.Click
-        If SizeLabel.Text = "NIL" Then
+    Private Sub OnOpenPrimaryTargetClicked(sender As Object, e As EventArgs) Handles BackupTarget2Label.Click
+        If BackupTarget2Label.Text = "NIL" Then
             Exit Sub
         End If
-        Dim dirNameC As String = SizeLabel.Text & R4PtargetDirName
+        Dim dirNameC As String = BackupTarget2Label.Text & R4PtargetDirName
         If Directory.Exists(dirNameC) = True Then
             Process.Start("explorer.exe", dirNameC)
 
@@ -535,7 +535,7 @@ Partial Public Class BackupApp
 
     End Sub
 
-    Private Sub OnBlinkerStop(sender As Object, e As System.EventArgs) Handles PauseButton.Click
+    Private Sub OnBlinkerStop(sender As Object, e As System.EventArgs) Handles BackupSuccessButton.Click
         BackupChampionBlinker = 0
     End Sub
 
@@ -544,12 +544,12 @@ Partial Public Class BackupApp
             MediaSyncForm.Focus()
             Exit Sub
         End If
-        RefreshButton.Focus() 'To eliminate the case of the timer autobackup continuing to run
+        DummyButton.Focus() 'To eliminate the case of the timer autobackup continuing to run
         ExitClicked() 'call page/thing to exit BUC
     End Sub
 
     Private Sub OnShowProgressClicked(sender As Object, e As EventArgs) Handles SettingsButton.Click
-        RefreshButton.Focus()
+        DummyButton.Focus()
         Dim CountWholeSecondsXRemaining As Integer
         Dim orgpos As Point = Me.Location
         ' This centres the dialog over this form. Example: form X 100, width 800, dialog width 300
@@ -565,21 +565,21 @@ Partial Public Class BackupApp
 
     Private Sub OnGridCellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DriveGrid.CellClick
         'NOTE: THERE IS NO ROW SELECTED, THESE EVENTS ARE AFTER A CELL IS SELECTED IN A ROW. The first action is the Row Enter, or Toggles when clicking on a cell in the same row.
-        If (ProgressPanel.Visible = True And SourceLabel.Text <> "NIL" And ScanButton.Visible = True And BackupTarget1Label.Text <> "NIL" And (Target2Button.Visible = False Or SizeLabel.Text = "NIL")) Then
+        If (SourceChosenPanel.Visible = True And SourceLabel.Text <> "NIL" And Target1Button.Visible = True And BackupTarget1Label.Text <> "NIL" And (Target2Button.Visible = False Or BackupTarget2Label.Text = "NIL")) Then
             Target2Button.Visible = True 'if the backup BUC BACKUPPCR directory is not selected, don't toggle this directory when clicking in the PCR grid
             Target2Button.PerformClick() 'mimics a click event
         End If
 
-        If ViewLogButton.Visible = False Then 'Turn on the Grid if not made visible
-            ViewLogButton.Visible = True
-            ViewLogButton.PerformClick() 'mimics a click event
+        If ConfirmSourceButton.Visible = False Then 'Turn on the Grid if not made visible
+            ConfirmSourceButton.Visible = True
+            ConfirmSourceButton.PerformClick() 'mimics a click event
         Else
 
-            ' ScanButton is clicked only when it is hidden, ProgressPanel is visible and a source
-            ' is selected.
-            If ProgressPanel.Visible = True And SourceLabel.Text <> "NIL" And ScanButton.Visible = False Then
-                ScanButton.Visible = True
-                ScanButton.PerformClick() 'mimics a click event
+            ' Target1Button is clicked only when it is hidden, SourceChosenPanel is visible and a
+            ' source is selected.
+            If SourceChosenPanel.Visible = True And SourceLabel.Text <> "NIL" And Target1Button.Visible = False Then
+                Target1Button.Visible = True
+                Target1Button.PerformClick() 'mimics a click event
             End If
         End If
 
@@ -589,13 +589,13 @@ Partial Public Class BackupApp
 
     End Sub
 
-    Private Sub OnDescriptionClick(sender As Object, e As EventArgs) Handles ResultPanel.Click
+    Private Sub OnDescriptionClick(sender As Object, e As EventArgs) Handles TargetChosenPanel.Click
         If MediaSyncForm.Visible = True Then 'if MS is visibe, block anything below it from being accessed
             MediaSyncForm.Focus()
             Exit Sub
         End If
 
-        If ExitButton.Visible = True Then
+        If StartBackupButton.Visible = True Then
             Dim warningmsg As String = "If a backup has not completed, resume its completion by clicking this button."
             Dim titlewarning As String = StringDecoder.DecodeString(975637512)
             Dim msgboxwidth As String = StringDecoder.DecodeString(975637745)
@@ -610,7 +610,7 @@ Partial Public Class BackupApp
     End Sub
 
     Private Sub OnPopInputRequested(sender As Object, e As EventArgs) Handles RecallDescriptionButton.Click
-        RefreshButton.Focus()
+        DummyButton.Focus()
         If MediaSyncForm.Visible = True Then 'if MS is visibe, block anything below it from being accessed
             MediaSyncForm.Focus()
             Exit Sub

@@ -133,8 +133,8 @@ Partial Public Class BackupApp
     End Sub
 
     ''' <summary>
-    ''' Leaves the running state: timers off, Back in place of Stop, and the description button
-    ''' hidden so that a new backup can start.
+    ''' Leaves the running state: timers off, ScanDrivesButton in place of Stop, and the description
+    ''' button hidden so that a new backup can start.
     ''' </summary>
     Private Sub ShowRunEnded(ByVal status As String)
         CopyProgressTimer.Enabled = False
@@ -143,7 +143,7 @@ Partial Public Class BackupApp
         CloseButton.Visible = False
         StopButton.Visible = False
         RecallDescriptionButton.Visible = False
-        BackButton.Visible = True
+        ScanDrivesButton.Visible = True
         ScanStatusLabel.Text = status
     End Sub
 

@@ -25,7 +25,7 @@ Partial Public Class BackupApp
 
         SourceLabel.Text = "NIL"
         BackupTarget1Label.Text = "NIL"
-        SizeLabel.Text = "NIL"
+        BackupTarget2Label.Text = "NIL"
 
         HideAllPanels()
 
@@ -235,7 +235,7 @@ Partial Public Class BackupApp
         lblDatagridBackground.Height = DriveGrid.Height
         ' Parenting the label to the grid at 0,0 makes it cover the grid's own area.
         lblDatagridBackground.Parent = DriveGrid
-        BackButton.Visible = True
+        ScanDrivesButton.Visible = True
 
         WindowMessageSender.chgChampThread(False)
         Me.Focus()
@@ -247,16 +247,16 @@ Partial Public Class BackupApp
         If DetailsPanel.Visible = False Then DriveGrid.Focus()
     End Sub
 
-    Private Sub OnSelectionChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ViewLogButton.Click
+    Private Sub OnSelectionChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ConfirmSourceButton.Click
 
-        RefreshButton.Focus()
-        If ScanButton.Visible = True Or Target2Button.Visible = True Or ExitButton.Visible = True Then
-            ScanButton.Visible = False
+        DummyButton.Focus()
+        If Target1Button.Visible = True Or Target2Button.Visible = True Or StartBackupButton.Visible = True Then
+            Target1Button.Visible = False
             Target2Button.Visible = False
-            ExitButton.Visible = False
+            StartBackupButton.Visible = False
             BackupTarget1Label.Text = "NIL"
-            SizeLabel.Text = "NIL"
-            ResultPanel.Visible = False
+            BackupTarget2Label.Text = "NIL"
+            TargetChosenPanel.Visible = False
         End If
 
         WindowMessageSender.chgChampThread(True)
@@ -273,7 +273,7 @@ Partial Public Class BackupApp
             Dim coring2 As DialogResult = argBox.ShowDialog()
             SourceLabel.Text = "NIL"
             WindowMessageSender.chgChampThread(False)
-            ViewLogButton.Visible = False
+            ConfirmSourceButton.Visible = False
             DriveGrid.ClearSelection()
             Return
 
@@ -324,7 +324,7 @@ Partial Public Class BackupApp
             Dim coring5 As DialogResult = argBox.ShowDialog()
             SourceLabel.Text = "NIL"
             WindowMessageSender.chgChampThread(False)
-            ViewLogButton.Visible = False
+            ConfirmSourceButton.Visible = False
             DriveGrid.ClearSelection()
             Return
 
@@ -337,7 +337,7 @@ Partial Public Class BackupApp
             Dim argBox As New TimedNoticeForm(letter, "Source Drive:", "2")
             Dim coring4 As DialogResult = argBox.ShowDialog()
             WindowMessageSender.chgChampThread(False)
-            ViewLogButton.Visible = False
+            ConfirmSourceButton.Visible = False
             DriveGrid.ClearSelection()
             Return
         End If
@@ -352,14 +352,14 @@ Partial Public Class BackupApp
             Dim coring1 As DialogResult = argBox.ShowDialog()
             SourceLabel.Text = "NIL"
             WindowMessageSender.chgChampThread(False)
-            ViewLogButton.Visible = False
+            ConfirmSourceButton.Visible = False
             DriveGrid.ClearSelection()
             Return
 
         End If
 
         ' The drive may not already be shown in either of the other two slots.
-        If SourceLabel.Text = BackupTarget1Label.Text Or SourceLabel.Text = SizeLabel.Text Then
+        If SourceLabel.Text = BackupTarget1Label.Text Or SourceLabel.Text = BackupTarget2Label.Text Then
             letter = StringDecoder.DecodeString(975637829) & SourceLabel.Text & StringDecoder.DecodeString(975637818)
             letter = letter & Environment.NewLine & Environment.NewLine & StringDecoder.DecodeString(975638009)
 
@@ -367,7 +367,7 @@ Partial Public Class BackupApp
             Dim coring3 As DialogResult = argBox.ShowDialog()
             SourceLabel.Text = "NIL"
             WindowMessageSender.chgChampThread(False)
-            ViewLogButton.Visible = False
+            ConfirmSourceButton.Visible = False
             DriveGrid.ClearSelection()
             Return
         End If
@@ -396,7 +396,7 @@ Partial Public Class BackupApp
             Dim argBox As New TimedNoticeForm(letter, "Source Drive:", "2")
             Dim coring4 As DialogResult = argBox.ShowDialog()
             WindowMessageSender.chgChampThread(False)
-            ViewLogButton.Visible = False
+            ConfirmSourceButton.Visible = False
             DriveGrid.ClearSelection()
             Return
         End If
@@ -413,7 +413,7 @@ chicken:
             SerialPartOne = CountFilesRecursive(SourceLabel.Text)
 
             DisplayInfo(SerialPartOne & StringDecoder.DecodeString(975637037) & SourceLabel.Text & Environment.NewLine & Environment.NewLine & StringDecoder.DecodeString(975637001))
-            ProgressPanel.Visible = True
+            SourceChosenPanel.Visible = True
 
             AttentionBlinker(SourceLabel)
 
@@ -459,9 +459,9 @@ chicken:
     Private Sub ValidateSelection(ByVal sender As Object)
 
         If SourceLabel.Text = "NIL" Then
-            ResultPanel.Visible = False
+            TargetChosenPanel.Visible = False
             BackupTarget1Label.Text = "NIL"
-            SizeLabel.Text = "NIL"
+            BackupTarget2Label.Text = "NIL"
 
             Dim letter As String = "There's no source selected. Select a source by choosing a row corresponding to the drive of your preference."
 
@@ -480,8 +480,8 @@ chicken:
             Return
         End If
 
-        If SizeLabel.Text = SourceLabel.Text Then
-            SizeLabel.Text = "NIL"
+        If BackupTarget2Label.Text = SourceLabel.Text Then
+            BackupTarget2Label.Text = "NIL"
             Dim letter As String = "The same drive that pretends to be a destination, is selected as source."
             letter = letter & Environment.NewLine & Environment.NewLine & StringDecoder.DecodeString(975637256)
 
@@ -492,8 +492,8 @@ chicken:
 
         ' A destination without a source slot set is cleared.
         If BackupTarget1Label.Text = "NIL" Then
-            If SizeLabel.Text <> "NIL" Then
-                SizeLabel.Text = "NIL"
+            If BackupTarget2Label.Text <> "NIL" Then
+                BackupTarget2Label.Text = "NIL"
                 Dim letter As String = StringDecoder.DecodeString(975637447)
 
                 Dim argBox As New TimedNoticeForm(letter, "Source Drive:", "2")
@@ -502,8 +502,8 @@ chicken:
             End If
         End If
 
-        If SizeLabel.Text = BackupTarget1Label.Text And SizeLabel.Text <> "NIL" Then
-            SizeLabel.Text = "NIL"
+        If BackupTarget2Label.Text = BackupTarget1Label.Text And BackupTarget2Label.Text <> "NIL" Then
+            BackupTarget2Label.Text = "NIL"
             Dim letter1 As String = StringDecoder.DecodeString(975637423)
             letter1 = letter1 & Environment.NewLine & Environment.NewLine & StringDecoder.DecodeString(975637256)
 

@@ -8,20 +8,13 @@ Partial Public Class BackupApp
     Inherits System.Windows.Forms.Form
 
     Friend WithEvents TitleLabel As System.Windows.Forms.Label
-    Friend WithEvents BackButton As System.Windows.Forms.Button
     Friend WithEvents DriveGrid As System.Windows.Forms.DataGridView
-    Friend WithEvents ScanButton As System.Windows.Forms.Button
     Friend WithEvents ScanStatusLabel As System.Windows.Forms.Label
     Friend WithEvents SourceLabel As System.Windows.Forms.Label
     Friend WithEvents TargetLabel As System.Windows.Forms.Label
     Friend WithEvents ElapsedLabel As System.Windows.Forms.Label
-    Friend WithEvents SizeLabel As System.Windows.Forms.Label
-    Friend WithEvents ProgressPanel As System.Windows.Forms.Panel
-    Friend WithEvents ResultPanel As System.Windows.Forms.Panel
-    Friend WithEvents ExitButton As System.Windows.Forms.Button
     Friend WithEvents StopButton As System.Windows.Forms.Button
     Friend WithEvents ResultLabel As System.Windows.Forms.Label
-    Friend WithEvents PauseButton As System.Windows.Forms.Button
     Friend WithEvents InfoLabel As System.Windows.Forms.Label
     Friend WithEvents LogoPictureBox As System.Windows.Forms.PictureBox
     Friend WithEvents DriveInfoLabel As System.Windows.Forms.Label
@@ -32,7 +25,6 @@ Partial Public Class BackupApp
     Friend WithEvents SpeedLabel As System.Windows.Forms.Label
     Friend WithEvents DetailsPanel As System.Windows.Forms.Panel
     Friend WithEvents HelpLinkLabel As System.Windows.Forms.LinkLabel
-    Friend WithEvents RefreshButton As System.Windows.Forms.Button
     Friend WithEvents HintToolTip As System.Windows.Forms.ToolTip
     Friend WithEvents StatusPictureBox As System.Windows.Forms.PictureBox
     Friend WithEvents DriveIconPictureBox As System.Windows.Forms.PictureBox
@@ -40,7 +32,6 @@ Partial Public Class BackupApp
     Friend WithEvents FooterPanel As System.Windows.Forms.Panel
     Friend WithEvents SettingsButton As System.Windows.Forms.Button
     Friend WithEvents HistoryButton As System.Windows.Forms.Button
-    Friend WithEvents ViewLogButton As System.Windows.Forms.Button
     Friend WithEvents CloseButton As System.Windows.Forms.Button
     Private WithEvents CopyProgressTimer As System.Windows.Forms.Timer
 
@@ -74,7 +65,7 @@ Partial Public Class BackupApp
                     PrimaryProgressBar.Visible = True
                     PrimaryPercentLabel.Visible = True
                 End If
-                If SizeLabel.Text <> "NIL" Then
+                If BackupTarget2Label.Text <> "NIL" Then
                     SecondaryProgressBar.Visible = True
                     SecondaryPercentLabel.Visible = True
                 End If
@@ -149,35 +140,35 @@ Partial Public Class BackupApp
 
 
     ''' <summary>
-    ''' Leaves BackButton as the only visible control among these.
+    ''' Leaves ScanDrivesButton as the only visible control among these.
     ''' </summary>
     Private Sub HideAllPanels()
-        ViewLogButton.Visible = False
-        ProgressPanel.Visible = False
-        ScanButton.Visible = False
+        ConfirmSourceButton.Visible = False
+        SourceChosenPanel.Visible = False
+        Target1Button.Visible = False
         Target2Button.Visible = False
-        ResultPanel.Visible = False
+        TargetChosenPanel.Visible = False
         PrimaryProgressBar.Visible = False
         PrimaryPercentLabel.Visible = False
         SecondaryProgressBar.Visible = False
         SecondaryPercentLabel.Visible = False
         DetailsPanel.Visible = False
-        ExitButton.Visible = False
+        StartBackupButton.Visible = False
         CloseButton.Visible = False
         StopButton.Visible = False
-        BackButton.Visible = True
-        PauseButton.Visible = False
+        ScanDrivesButton.Visible = True
+        BackupSuccessButton.Visible = False
     End Sub
 
 
-    Private Sub OnStartScanClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles BackButton.Click
+    Private Sub OnStartScanClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ScanDrivesButton.Click
         ' No scan can start while the settings form is open; focus is sent back to that form
         ' instead.
         If CustomThreadServices1.Visible Then
             CustomThreadServices1.Focus()
             Exit Sub
         End If
-        RefreshButton.Focus()
+        DummyButton.Focus()
         If CoverLabel.Visible Then
             CoverLabel.Visible = False
         End If

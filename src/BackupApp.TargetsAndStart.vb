@@ -4,9 +4,9 @@ Imports System.IO
 Partial Public Class BackupApp
     Inherits System.Windows.Forms.Form
 
-    Private Sub SourceCellClick(ByVal e As Object, ByVal e1 As System.EventArgs) Handles ScanButton.Click
+    Private Sub SourceCellClick(ByVal e As Object, ByVal e1 As System.EventArgs) Handles Target1Button.Click
 
-        RefreshButton.Focus()
+        DummyButton.Focus()
 
         ' Set to True for the handler's work. Every path below puts it back to False, including
         ' the early exit.
@@ -33,14 +33,14 @@ Partial Public Class BackupApp
             Dim r As DialogResult = attnm.ShowDialog
             WindowMessageSender.chgChampThread(False)
 
-            ScanButton.Visible = False
+            Target1Button.Visible = False
             WorkingOnItLabel.Visible = False
             DriveGrid.ClearSelection()
             Exit Sub
         Else
             If SelectedSourceSize > AvailableSpace Then
 
-                ResultPanel.Visible = True
+                TargetChosenPanel.Visible = True
                 ValidateSelection(1)
                 RefreshActionButtons()
                 ' SelectThemDrives uses this row later to highlight Target 1. A value of -1, set
@@ -60,7 +60,7 @@ Partial Public Class BackupApp
                 Dim attn As New TimedNoticeForm(msg, "OK", "CAUTION")
                 Dim r As DialogResult = attn.ShowDialog
 
-                ScanButton.Visible = False
+                Target1Button.Visible = False
                 WorkingOnItLabel.Visible = False
                 DriveGrid.ClearSelection()
 
@@ -72,7 +72,7 @@ Partial Public Class BackupApp
     End Sub
     Private Sub TargetCellClick(ByVal e As Object, ByVal e1 As System.EventArgs) Handles Target2Button.Click
 
-        RefreshButton.Focus()
+        DummyButton.Focus()
 
         ' Reset right after the loop, so every later exit from this handler leaves it False.
         WindowMessageSender.chgChampThread(True)
@@ -103,7 +103,7 @@ Partial Public Class BackupApp
 
         ' Clicking the row already shown as Target 2 asks the user. Yes clears Target 2, and any
         ' other answer leaves it unchanged, because the else branch is not entered.
-        If SizeLabel.Text <> StringDecoder.DecodeString(975635663) And PreviousName = SizeLabel.Text Then
+        If BackupTarget2Label.Text <> StringDecoder.DecodeString(975635663) And PreviousName = BackupTarget2Label.Text Then
 
             Dim msg1 As String = StringDecoder.DecodeString(975636963)
 
@@ -112,16 +112,16 @@ Partial Public Class BackupApp
 
             If r = Windows.Forms.DialogResult.Yes Then
 
-                SizeLabel.Text = StringDecoder.DecodeString(975635663)
+                BackupTarget2Label.Text = StringDecoder.DecodeString(975635663)
                 Exit Sub
             End If
         Else
-            SizeLabel.Text = PreviousName
+            BackupTarget2Label.Text = PreviousName
 
             ' Target 2 may be neither the source nor Target 1. Each rejection clears the label
             ' before showing its notice.
-            If SizeLabel.Text = SourceLabel.Text Then
-                SizeLabel.Text = StringDecoder.DecodeString(975635663)
+            If BackupTarget2Label.Text = SourceLabel.Text Then
+                BackupTarget2Label.Text = StringDecoder.DecodeString(975635663)
                 Dim msg As String
                 msg = StringDecoder.DecodeString(975637307)
                 msg = msg & System.Environment.NewLine & System.Environment.NewLine & StringDecoder.DecodeString(975637256)
@@ -130,8 +130,8 @@ Partial Public Class BackupApp
                 Exit Sub
             End If
 
-            If SizeLabel.Text = BackupTarget1Label.Text Then
-                SizeLabel.Text = StringDecoder.DecodeString(975635663)
+            If BackupTarget2Label.Text = BackupTarget1Label.Text Then
+                BackupTarget2Label.Text = StringDecoder.DecodeString(975635663)
                 Dim msg As String
                 msg = StringDecoder.DecodeString(975636927)
                 msg = msg & System.Environment.NewLine & System.Environment.NewLine & StringDecoder.DecodeString(975637256)
@@ -142,19 +142,19 @@ Partial Public Class BackupApp
 
             If SelectedTargetSize > AvailableSpace Then
 
-                ResultPanel.Visible = True
+                TargetChosenPanel.Visible = True
                 ValidateSelection(2)
                 RefreshActionButtons()
 
-                ' Used by SelectThemDrives, and only when SizeLabel is not cleared.
+                ' Used by SelectThemDrives, and only when BackupTarget2Label is not cleared.
                 Target2IndexSource = rowIndex
 
-                AttentionBlinker(SizeLabel)
+                AttentionBlinker(BackupTarget2Label)
 
             Else
 
                 Target2IndexSource = -1
-                SizeLabel.Text = StringDecoder.DecodeString(975635663)
+                BackupTarget2Label.Text = StringDecoder.DecodeString(975635663)
                 Dim msg As String = "The  Selected Second Target Drive does not have Sufficient Space to Back Up Your Files."
                 msg = msg & System.Environment.NewLine & System.Environment.NewLine & "Please select Another target drive or deselect Target 2 by selecting what it already has."
                 Dim attn As New TimedNoticeForm(msg, "OK", "CAUTION")
@@ -170,16 +170,16 @@ Partial Public Class BackupApp
 
     Private Sub RefreshActionButtons()
 
-        ' Exit is shown only when both the source and Target 1 are set.
+        ' StartBackupButton is shown only when both the source and Target 1 are set.
         If SourceLabel.Text = StringDecoder.DecodeString(975635663) Or BackupTarget1Label.Text = StringDecoder.DecodeString(975635663) Then
 
-            ExitButton.Visible = False
+            StartBackupButton.Visible = False
             WorkingOnItLabel.Visible = False
             Exit Sub
 
         Else
 
-            ExitButton.Visible = True
+            StartBackupButton.Visible = True
 
         End If
 
@@ -202,9 +202,9 @@ Partial Public Class BackupApp
                     valstr = valstr & CStr(r.Next(0, 2)) & " "
                 Next OneChar
                 InfoLabel.Text = valstr
-                ' The label is moved into ResultPanel and brought to the front so that it is drawn
-                ' above the panel's other controls.
-                InfoLabel.Parent = ResultPanel
+                ' The label is moved into TargetChosenPanel and brought to the front so that it is
+                ' drawn above the panel's other controls.
+                InfoLabel.Parent = TargetChosenPanel
                 InfoLabel.BringToFront()
                 InfoLabel.Refresh()
             End If
@@ -213,7 +213,7 @@ Partial Public Class BackupApp
     End Sub
 
 
-    Private Sub StartBackupClick(ByVal sender As Object, ByVal e1 As System.EventArgs) Handles ExitButton.Click
+    Private Sub StartBackupClick(ByVal sender As Object, ByVal e1 As System.EventArgs) Handles StartBackupButton.Click
 
         ' If the description form is already open, it gets the focus and nothing else in this
         ' handler runs.
@@ -273,12 +273,12 @@ Partial Public Class BackupApp
         WhichTarget = 1
 
         Target2Button.Visible = False
-        ScanButton.Visible = False
+        Target1Button.Visible = False
         WorkingOnItLabel.Visible = False
 
         formisclosing = 0
 
-        PauseButton.Visible = False
+        BackupSuccessButton.Visible = False
 
 
         ' The path must be longer than two characters, so "C:" alone is rejected but "C:\" is
@@ -286,7 +286,7 @@ Partial Public Class BackupApp
         If SourceLabel.Text.Length > 2 And SourceLabel.Text <> StringDecoder.DecodeString(975635663) Then
 
             Target2Button.Visible = False
-            ScanButton.Visible = False
+            Target1Button.Visible = False
             WorkingOnItLabel.Visible = False
 
             DriveGrid.ClearSelection()
@@ -304,7 +304,7 @@ Partial Public Class BackupApp
 
                 CloseButton.Visible = False
                 StopButton.Visible = False
-                BackButton.Visible = True
+                ScanDrivesButton.Visible = True
                 Exit Sub
             Else
 
@@ -339,8 +339,8 @@ Partial Public Class BackupApp
                             msg = msg & System.Environment.NewLine & System.Environment.NewLine & "You will need to make a change in the files within your selected H.D. or modify the bookmark that defines how your files are selected, for your Base Backup to be performed."
                             Dim attna As New TimedNoticeForm(msg, "OK", "CAUTION")
                             Dim r1 As DialogResult = attna.ShowDialog
-                            BackButton.PerformClick()
-                            RefreshButton.Focus()
+                            ScanDrivesButton.PerformClick()
+                            DummyButton.Focus()
 
                             Exit Sub
                         Else
@@ -368,7 +368,7 @@ Partial Public Class BackupApp
                                     InfoLabel.Visible = False
                                     CloseButton.Visible = False
                                     StopButton.Visible = False
-                                    BackButton.Visible = True
+                                    ScanDrivesButton.Visible = True
                                     CopyProgressTimer.Enabled = False
 
                                     ThisBackupStatusDetailed = StringDecoder.DecodeString(975636003)
@@ -394,10 +394,10 @@ Partial Public Class BackupApp
 
                 End If
 
-                If SizeLabel.Text <> StringDecoder.DecodeString(975635663) Then
+                If BackupTarget2Label.Text <> StringDecoder.DecodeString(975635663) Then
                     'initial target backup exists to some extent at least
 
-                    OutputDirTarget = SizeLabel.Text & R4PtargetDirName
+                    OutputDirTarget = BackupTarget2Label.Text & R4PtargetDirName
 
                     OutputDirTarget = OutputDirTarget & "Files of " & ChosenSourceLetterName
 
@@ -441,7 +441,7 @@ Partial Public Class BackupApp
                                     InfoLabel.Visible = False
                                     CloseButton.Visible = False
                                     StopButton.Visible = False
-                                    BackButton.Visible = True
+                                    ScanDrivesButton.Visible = True
                                     CopyProgressTimer.Enabled = False
 
                                     ThisBackupStatusDetailed = StringDecoder.DecodeString(975636003)
@@ -456,7 +456,7 @@ Partial Public Class BackupApp
 
                                 ' Target 2 keeps its earlier backup, and the run goes on to Target 1
                                 ' alone, whose earlier backup may already have been deleted above.
-                                SizeLabel.Text = "NIL"
+                                BackupTarget2Label.Text = "NIL"
 
                             End If
 
@@ -466,12 +466,12 @@ Partial Public Class BackupApp
 
                 End If
 
-                ' The buttons are switched to the running state before the worker starts, so Back
-                ' and Exit are hidden during the copy.
+                ' The buttons are switched to the running state before the worker starts, so
+                ' ScanDrivesButton and StartBackupButton are hidden during the copy.
                 CloseButton.Visible = True
                 StopButton.Visible = True
-                ExitButton.Visible = False
-                BackButton.Visible = False
+                StartBackupButton.Visible = False
+                ScanDrivesButton.Visible = False
 
                 SelectThemDrives()
 
@@ -490,7 +490,7 @@ Partial Public Class BackupApp
 
                 Else
                     InfoLabel.Visible = False
-                    ExitButton.Visible = False
+                    StartBackupButton.Visible = False
                     Dim msg As String = "Cannot start Second Copy while the First is Still Running. Wait OR Cancel Now."
                     msg = msg & System.Environment.NewLine & System.Environment.NewLine & "Totally Restart the App if you choose Cancel."
                     Dim attn As New TimedNoticeForm(msg, "OK", "CAUTION")
@@ -502,7 +502,7 @@ Partial Public Class BackupApp
         Else
 
             InfoLabel.Visible = False
-            ExitButton.Visible = False
+            StartBackupButton.Visible = False
 
             Dim msg As String = "Back Up Sources are Not Registered in the datagridview data base table."
             msg = msg & System.Environment.NewLine & System.Environment.NewLine & "Stop. Set-up Backup Sources Now. Do not push any buttons."
@@ -534,7 +534,7 @@ Partial Public Class BackupApp
 
         End If
         ' Target 2 is highlighted only if a row is recorded and the label has not been cleared.
-        If Target2IndexSource > -1 And SizeLabel.Text <> StringDecoder.DecodeString(975635663) Then
+        If Target2IndexSource > -1 And BackupTarget2Label.Text <> StringDecoder.DecodeString(975635663) Then
 
             DriveGrid.Rows(Target2IndexSource).Selected = True
             DriveGrid.Rows(Target2IndexSource).DefaultCellStyle.SelectionBackColor = Color.PaleGoldenrod
@@ -577,7 +577,7 @@ Partial Public Class BackupApp
         If WhichTarget = 1 Then
             OutputDirTarget = Invoke(Function() BackupTarget1Label.Text) & R4PtargetDirName
         Else
-            OutputDirTarget = Invoke(Function() SizeLabel.Text) & R4PtargetDirName
+            OutputDirTarget = Invoke(Function() BackupTarget2Label.Text) & R4PtargetDirName
         End If
 
         ' This path must be built exactly as in StartBackupClick, or the existence and size checks

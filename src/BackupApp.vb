@@ -125,11 +125,11 @@ Partial Public Class BackupApp
         Me.DriveGrid = New System.Windows.Forms.DataGridView()
         Me.lblDatagridBackground = New System.Windows.Forms.Label()
         Me.CoverLabel = New System.Windows.Forms.Label()
-        Me.BackButton = New System.Windows.Forms.Button()
-        Me.ViewLogButton = New System.Windows.Forms.Button()
-        Me.ProgressPanel = New System.Windows.Forms.Panel()
-        Me.ScanButton = New System.Windows.Forms.Button()
-        Me.ResultPanel = New System.Windows.Forms.Panel()
+        Me.ScanDrivesButton = New System.Windows.Forms.Button()
+        Me.ConfirmSourceButton = New System.Windows.Forms.Button()
+        Me.SourceChosenPanel = New System.Windows.Forms.Panel()
+        Me.Target1Button = New System.Windows.Forms.Button()
+        Me.TargetChosenPanel = New System.Windows.Forms.Panel()
         Me.Target2Button = New System.Windows.Forms.Button()
         Me.WorkingOnItLabel = New System.Windows.Forms.Label()
         Me.SourceTitleLabel = New System.Windows.Forms.Label()
@@ -137,20 +137,20 @@ Partial Public Class BackupApp
         Me.Target1TitleLabel = New System.Windows.Forms.Label()
         Me.BackupTarget1Label = New System.Windows.Forms.Label()
         Me.Target2TitleLabel = New System.Windows.Forms.Label()
-        Me.SizeLabel = New System.Windows.Forms.Label()
+        Me.BackupTarget2Label = New System.Windows.Forms.Label()
         Me.DetailsPanel = New System.Windows.Forms.Panel()
         Me.PrimaryProgressBar = New System.Windows.Forms.ProgressBar()
         Me.PrimaryPercentLabel = New System.Windows.Forms.Label()
         Me.SecondaryProgressBar = New System.Windows.Forms.ProgressBar()
         Me.SecondaryPercentLabel = New System.Windows.Forms.Label()
-        Me.ExitButton = New System.Windows.Forms.Button()
+        Me.StartBackupButton = New System.Windows.Forms.Button()
         Me.StopButton = New System.Windows.Forms.Button()
         Me.CloseButton = New System.Windows.Forms.Button()
-        Me.PauseButton = New System.Windows.Forms.Button()
+        Me.BackupSuccessButton = New System.Windows.Forms.Button()
         Me.RecallDescriptionButton = New System.Windows.Forms.Button()
         Me.ResultLabel = New System.Windows.Forms.Label()
         Me.ScanStatusLabel = New System.Windows.Forms.Label()
-        Me.RefreshButton = New System.Windows.Forms.Button()
+        Me.DummyButton = New System.Windows.Forms.Button()
         Me.HintToolTip = New System.Windows.Forms.ToolTip(Me._components)
         Me.CopyProgressTimer = New System.Windows.Forms.Timer(Me._components)
         CType(Me.DriveGrid, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -236,47 +236,47 @@ Partial Public Class BackupApp
         Me.CoverLabel.Visible = False
         Me.CoverLabel.Name = "CoverLabel"
         '
-        'BackButton
+        'ScanDrivesButton
         '
-        Me.BackButton.Location = New System.Drawing.Point(12, 262)
-        Me.BackButton.Size = New System.Drawing.Size(120, 30)
-        Me.BackButton.Text = "Scan drives"
-        Me.BackButton.UseVisualStyleBackColor = True
-        Me.BackButton.Name = "BackButton"
+        Me.ScanDrivesButton.Location = New System.Drawing.Point(12, 262)
+        Me.ScanDrivesButton.Size = New System.Drawing.Size(120, 30)
+        Me.ScanDrivesButton.Text = "Scan drives"
+        Me.ScanDrivesButton.UseVisualStyleBackColor = True
+        Me.ScanDrivesButton.Name = "ScanDrivesButton"
         '
-        'ViewLogButton
+        'ConfirmSourceButton
         '
-        Me.ViewLogButton.Location = New System.Drawing.Point(140, 262)
-        Me.ViewLogButton.Size = New System.Drawing.Size(150, 30)
-        Me.ViewLogButton.Text = "Use as source"
-        Me.ViewLogButton.UseVisualStyleBackColor = True
-        Me.ViewLogButton.Visible = False
-        Me.ViewLogButton.Name = "ViewLogButton"
+        Me.ConfirmSourceButton.Location = New System.Drawing.Point(140, 262)
+        Me.ConfirmSourceButton.Size = New System.Drawing.Size(150, 30)
+        Me.ConfirmSourceButton.Text = "Use as source"
+        Me.ConfirmSourceButton.UseVisualStyleBackColor = True
+        Me.ConfirmSourceButton.Visible = False
+        Me.ConfirmSourceButton.Name = "ConfirmSourceButton"
         '
-        'ProgressPanel
+        'SourceChosenPanel
         '
-        Me.ProgressPanel.Location = New System.Drawing.Point(296, 258)
-        Me.ProgressPanel.Size = New System.Drawing.Size(160, 38)
-        Me.ProgressPanel.Visible = False
-        Me.ProgressPanel.Name = "ProgressPanel"
-        Me.ProgressPanel.Controls.Add(Me.ScanButton)
+        Me.SourceChosenPanel.Location = New System.Drawing.Point(296, 258)
+        Me.SourceChosenPanel.Size = New System.Drawing.Size(160, 38)
+        Me.SourceChosenPanel.Visible = False
+        Me.SourceChosenPanel.Name = "SourceChosenPanel"
+        Me.SourceChosenPanel.Controls.Add(Me.Target1Button)
         '
-        'ScanButton
+        'Target1Button
         '
-        Me.ScanButton.Location = New System.Drawing.Point(4, 4)
-        Me.ScanButton.Size = New System.Drawing.Size(150, 30)
-        Me.ScanButton.Text = "Use as target 1"
-        Me.ScanButton.UseVisualStyleBackColor = True
-        Me.ScanButton.Visible = False
-        Me.ScanButton.Name = "ScanButton"
+        Me.Target1Button.Location = New System.Drawing.Point(4, 4)
+        Me.Target1Button.Size = New System.Drawing.Size(150, 30)
+        Me.Target1Button.Text = "Use as target 1"
+        Me.Target1Button.UseVisualStyleBackColor = True
+        Me.Target1Button.Visible = False
+        Me.Target1Button.Name = "Target1Button"
         '
-        'ResultPanel
+        'TargetChosenPanel
         '
-        Me.ResultPanel.Location = New System.Drawing.Point(462, 258)
-        Me.ResultPanel.Size = New System.Drawing.Size(160, 38)
-        Me.ResultPanel.Visible = False
-        Me.ResultPanel.Name = "ResultPanel"
-        Me.ResultPanel.Controls.Add(Me.Target2Button)
+        Me.TargetChosenPanel.Location = New System.Drawing.Point(462, 258)
+        Me.TargetChosenPanel.Size = New System.Drawing.Size(160, 38)
+        Me.TargetChosenPanel.Visible = False
+        Me.TargetChosenPanel.Name = "TargetChosenPanel"
+        Me.TargetChosenPanel.Controls.Add(Me.Target2Button)
         '
         'Target2Button
         '
@@ -332,13 +332,13 @@ Partial Public Class BackupApp
         Me.Target2TitleLabel.Text = "Target 2:"
         Me.Target2TitleLabel.Name = "Target2TitleLabel"
         '
-        'SizeLabel
+        'BackupTarget2Label
         '
-        Me.SizeLabel.AutoSize = True
-        Me.SizeLabel.Cursor = System.Windows.Forms.Cursors.Hand
-        Me.SizeLabel.Location = New System.Drawing.Point(90, 358)
-        Me.SizeLabel.Text = "NIL"
-        Me.SizeLabel.Name = "SizeLabel"
+        Me.BackupTarget2Label.AutoSize = True
+        Me.BackupTarget2Label.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.BackupTarget2Label.Location = New System.Drawing.Point(90, 358)
+        Me.BackupTarget2Label.Text = "NIL"
+        Me.BackupTarget2Label.Name = "BackupTarget2Label"
         '
         'DetailsPanel
         '
@@ -379,14 +379,14 @@ Partial Public Class BackupApp
         Me.SecondaryPercentLabel.Visible = False
         Me.SecondaryPercentLabel.Name = "SecondaryPercentLabel"
         '
-        'ExitButton
+        'StartBackupButton
         '
-        Me.ExitButton.Location = New System.Drawing.Point(12, 384)
-        Me.ExitButton.Size = New System.Drawing.Size(150, 32)
-        Me.ExitButton.Text = "Start backup"
-        Me.ExitButton.UseVisualStyleBackColor = True
-        Me.ExitButton.Visible = False
-        Me.ExitButton.Name = "ExitButton"
+        Me.StartBackupButton.Location = New System.Drawing.Point(12, 384)
+        Me.StartBackupButton.Size = New System.Drawing.Size(150, 32)
+        Me.StartBackupButton.Text = "Start backup"
+        Me.StartBackupButton.UseVisualStyleBackColor = True
+        Me.StartBackupButton.Visible = False
+        Me.StartBackupButton.Name = "StartBackupButton"
         '
         'StopButton
         '
@@ -406,13 +406,13 @@ Partial Public Class BackupApp
         Me.CloseButton.Visible = False
         Me.CloseButton.Name = "CloseButton"
         '
-        'PauseButton
+        'BackupSuccessButton
         '
-        Me.PauseButton.BackColor = System.Drawing.Color.Lime
-        Me.PauseButton.Location = New System.Drawing.Point(386, 384)
-        Me.PauseButton.Size = New System.Drawing.Size(250, 32)
-        Me.PauseButton.Visible = False
-        Me.PauseButton.Name = "PauseButton"
+        Me.BackupSuccessButton.BackColor = System.Drawing.Color.Lime
+        Me.BackupSuccessButton.Location = New System.Drawing.Point(386, 384)
+        Me.BackupSuccessButton.Size = New System.Drawing.Size(250, 32)
+        Me.BackupSuccessButton.Visible = False
+        Me.BackupSuccessButton.Name = "BackupSuccessButton"
         '
         'RecallDescriptionButton
         '
@@ -437,12 +437,12 @@ Partial Public Class BackupApp
         Me.ScanStatusLabel.Size = New System.Drawing.Size(796, 20)
         Me.ScanStatusLabel.Name = "ScanStatusLabel"
         '
-        'RefreshButton
+        'DummyButton
         '
-        Me.RefreshButton.Location = New System.Drawing.Point(-40, -40)
-        Me.RefreshButton.Size = New System.Drawing.Size(10, 10)
-        Me.RefreshButton.TabStop = False
-        Me.RefreshButton.Name = "RefreshButton"
+        Me.DummyButton.Location = New System.Drawing.Point(-40, -40)
+        Me.DummyButton.Size = New System.Drawing.Size(10, 10)
+        Me.DummyButton.TabStop = False
+        Me.DummyButton.Name = "DummyButton"
         '
         'BackupApp
         '
@@ -454,26 +454,26 @@ Partial Public Class BackupApp
         Me.Controls.Add(Me.DriveGrid)
         Me.Controls.Add(Me.lblDatagridBackground)
         Me.Controls.Add(Me.CoverLabel)
-        Me.Controls.Add(Me.BackButton)
-        Me.Controls.Add(Me.ViewLogButton)
-        Me.Controls.Add(Me.ProgressPanel)
-        Me.Controls.Add(Me.ResultPanel)
+        Me.Controls.Add(Me.ScanDrivesButton)
+        Me.Controls.Add(Me.ConfirmSourceButton)
+        Me.Controls.Add(Me.SourceChosenPanel)
+        Me.Controls.Add(Me.TargetChosenPanel)
         Me.Controls.Add(Me.WorkingOnItLabel)
         Me.Controls.Add(Me.SourceTitleLabel)
         Me.Controls.Add(Me.SourceLabel)
         Me.Controls.Add(Me.Target1TitleLabel)
         Me.Controls.Add(Me.BackupTarget1Label)
         Me.Controls.Add(Me.Target2TitleLabel)
-        Me.Controls.Add(Me.SizeLabel)
+        Me.Controls.Add(Me.BackupTarget2Label)
         Me.Controls.Add(Me.DetailsPanel)
-        Me.Controls.Add(Me.ExitButton)
+        Me.Controls.Add(Me.StartBackupButton)
         Me.Controls.Add(Me.StopButton)
         Me.Controls.Add(Me.CloseButton)
-        Me.Controls.Add(Me.PauseButton)
+        Me.Controls.Add(Me.BackupSuccessButton)
         Me.Controls.Add(Me.RecallDescriptionButton)
         Me.Controls.Add(Me.ResultLabel)
         Me.Controls.Add(Me.ScanStatusLabel)
-        Me.Controls.Add(Me.RefreshButton)
+        Me.Controls.Add(Me.DummyButton)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
         Me.Name = "BackupApp"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen

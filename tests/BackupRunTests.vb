@@ -9,7 +9,7 @@ Public Class BackupRunTests
     Private Shared Function ReadyRun(ByVal window As BackupApp, ByVal source As String, ByVal target1 As String, ByVal target2 As String) As String
         window.SourceLabel.Text = source & "/"
         window.BackupTarget1Label.Text = target1 & "/"
-        window.SizeLabel.Text = If(target2 Is Nothing, "NIL", target2 & "/")
+        window.BackupTarget2Label.Text = If(target2 Is Nothing, "NIL", target2 & "/")
         window.ChosenSourceLetterName = "C"
         window.UniqueVolumeID = "V1"
         window.WhichTarget = 1
@@ -37,7 +37,7 @@ Public Class BackupRunTests
                        Dim backupName = ReadyRun(window, source, Path.Combine(root, "t1"), Path.Combine(root, "t2"))
 
                        window.bgwWorker.RunWorkerAsync()
-                       Ui.Pump(Function() window.PauseButton.Visible)
+                       Ui.Pump(Function() window.BackupSuccessButton.Visible)
 
                        For Each target In {"t1", "t2"}
                            For Each name In files
@@ -45,7 +45,7 @@ Public Class BackupRunTests
                            Next
                        Next
                        Assert.Equal(2, window.WhichTarget)
-                       Assert.Equal("Backup Completed Successfully.", window.PauseButton.Text)
+                       Assert.Equal("Backup Completed Successfully.", window.BackupSuccessButton.Text)
                        Assert.Equal(Ui.Query(window, "SELECT max(rowid) FROM tblSTART"), window.LastRowId)
                    Finally
                        Ui.CloseWindow()

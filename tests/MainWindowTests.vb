@@ -14,7 +14,7 @@ Public Class MainWindowTests
                        Dim stopped = Assert.Throws(Of MissingMemberException)(Sub() Ui.Raise(window.DriveGrid, GetType(DataGridView), "OnCellClick", New DataGridViewCellEventArgs(1, 0)))
 
                        Assert.Contains("975637716", stopped.Message)
-                       Assert.True(window.ViewLogButton.Visible)
+                       Assert.True(window.ConfirmSourceButton.Visible)
                        Assert.Equal(window.DriveGrid.Rows(0).Cells("DriveLetterCollection").Value, window.SourceLabel.Text)
                    Finally
                        Ui.CloseWindow()
@@ -28,19 +28,19 @@ Public Class MainWindowTests
                    Dim window = Ui.ShownWindow()
                    Try
                        Ui.Scan(window)
-                       window.ViewLogButton.Visible = True
-                       window.ProgressPanel.Visible = True
+                       window.ConfirmSourceButton.Visible = True
+                       window.SourceChosenPanel.Visible = True
                        window.SourceLabel.Text = "/"
                        window.DriveGrid.Rows(0).Cells(1).Selected = True
                        Dim click As Action = Sub() Ui.Raise(window.DriveGrid, GetType(DataGridView), "OnCellClick", New DataGridViewCellEventArgs(1, 0))
 
                        ' Target 1: its button is hidden, so the click shows it and clicks it.
                        Assert.Contains("975634716", Assert.ThrowsAny(Of ArgumentException)(click).Message)
-                       Assert.True(window.ScanButton.Visible)
+                       Assert.True(window.Target1Button.Visible)
 
                        ' Target 2: once target 1 is chosen, the click goes to the target-2 button.
                        window.BackupTarget1Label.Text = "/x"
-                       window.ResultPanel.Visible = True
+                       window.TargetChosenPanel.Visible = True
                        Assert.Contains("975634716", Assert.ThrowsAny(Of ArgumentException)(click).Message)
                        Assert.True(window.Target2Button.Visible)
                    Finally
@@ -153,7 +153,7 @@ Public Class MainWindowTests
                    Dim messages As New List(Of String)
                    Try
                        ' Scan again: the info box is cleared first, at its hidden text.
-                       Assert.Throws(Of MissingMemberException)(Sub() window.BackButton.PerformClick())
+                       Assert.Throws(Of MissingMemberException)(Sub() window.ScanDrivesButton.PerformClick())
                        Assert.False(window.DriveGrid.Visible)
 
                        ' Stop: No keeps the run; Yes marks it failed and stops at the hidden text, which
@@ -172,8 +172,8 @@ Public Class MainWindowTests
 
                        ' Success: its button stops the blinking.
                        window.BackupChampionBlinker = 1
-                       window.PauseButton.Visible = True
-                       window.PauseButton.PerformClick()
+                       window.BackupSuccessButton.Visible = True
+                       window.BackupSuccessButton.PerformClick()
                        Assert.Equal(0, window.BackupChampionBlinker)
                    Finally
                        Ui.CloseWindow()
