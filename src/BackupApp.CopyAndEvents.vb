@@ -428,13 +428,13 @@ Partial Public Class BackupApp
         End If
     End Sub
 
-    Private Sub OnOpenSecondaryTargetClicked(sender As Object, e As EventArgs) Handles BackupTarget1Label.Click
+    Private Sub OnOpenTarget1Clicked(sender As Object, e As EventArgs) Handles BackupTarget1Label.Click
         If BackupTarget1Label.Text = "NIL" Then
             Exit Sub
         End If
-        ' This is plain concatenation, so the label text and R4PtargetDirName together must form
+        ' This is plain concatenation, so the label text and BackupFolderName together must form
         ' the path, separator included.
-        Dim dirNameB As String = BackupTarget1Label.Text & R4PtargetDirName 'target folder name included
+        Dim dirNameB As String = BackupTarget1Label.Text & BackupFolderName 'target folder name included
         If Directory.Exists(dirNameB) = True Then
             Process.Start("explorer.exe", dirNameB)
         Else
@@ -450,11 +450,11 @@ Partial Public Class BackupApp
         End If
     End Sub
 
-    Private Sub OnOpenPrimaryTargetClicked(sender As Object, e As EventArgs) Handles BackupTarget2Label.Click
+    Private Sub OnOpenTarget2Clicked(sender As Object, e As EventArgs) Handles BackupTarget2Label.Click
         If BackupTarget2Label.Text = "NIL" Then
             Exit Sub
         End If
-        Dim dirNameC As String = BackupTarget2Label.Text & R4PtargetDirName
+        Dim dirNameC As String = BackupTarget2Label.Text & BackupFolderName
         If Directory.Exists(dirNameC) = True Then
             Process.Start("explorer.exe", dirNameC)
 
@@ -502,9 +502,9 @@ Partial Public Class BackupApp
         End If
         ' The drag start stores the cursor offset from the form's corner. Example: cursor X 500
         ' with Left 300 gives 200. Moving the cursor to 520 then puts Left at 320.
-        _isBackupRunning = True
+        _isDragging = True
         _dragOffsetX = Windows.Forms.Cursor.Position.X - Left
-        _copiedFileCount = Windows.Forms.Cursor.Position.Y - Top
+        _dragOffsetY = Windows.Forms.Cursor.Position.Y - Top
     End Sub
 
     Private Sub OnFormMouseMove(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
@@ -513,8 +513,8 @@ Partial Public Class BackupApp
             Exit Sub
         End If
         ' The location is set once more from itself, which leaves the form where the drag put it.
-        If _isBackupRunning Then
-            Top = Windows.Forms.Cursor.Position.Y - _copiedFileCount
+        If _isDragging Then
+            Top = Windows.Forms.Cursor.Position.Y - _dragOffsetY
             Left = Windows.Forms.Cursor.Position.X - _dragOffsetX
             If Me.Visible = True Then
                 Me.Location = New Point(Me.Location.X, Me.Location.Y)
@@ -528,7 +528,7 @@ Partial Public Class BackupApp
             MediaSyncForm.Focus()
             Exit Sub
         End If
-        _isBackupRunning = False
+        _isDragging = False
     End Sub
 
     Private Sub OnPlaceholderClick(sender As Object, e As System.EventArgs)
@@ -548,18 +548,18 @@ Partial Public Class BackupApp
         ExitClicked() 'call page/thing to exit BUC
     End Sub
 
-    Private Sub OnShowProgressClicked(sender As Object, e As EventArgs) Handles SettingsButton.Click
+    Private Sub OnBeepSettingsClicked(sender As Object, e As EventArgs) Handles SettingsButton.Click
         DummyButton.Focus()
-        Dim CountWholeSecondsXRemaining As Integer
+        Dim dialogX As Integer
         Dim orgpos As Point = Me.Location
         ' This centres the dialog over this form. Example: form X 100, width 800, dialog width 300
         ' gives 100 + 400 - 150 = 350. The / operator yields a Double, which is rounded when
         ' assigned to Integer.
-        CountWholeSecondsXRemaining = orgpos.X + (Me.Size.Width / 2 - CustomThreadServices1.Width / 2)
-        Dim CountWholeSecondsYYRemaining As Integer = orgpos.Y + (Me.Size.Height / 2 - CustomThreadServices1.Height / 2)
-        Dim idkeep As New Point(CountWholeSecondsXRemaining, CountWholeSecondsYYRemaining)
+        dialogX = orgpos.X + (Me.Size.Width / 2 - CustomThreadServices1.Width / 2)
+        Dim dialogY As Integer = orgpos.Y + (Me.Size.Height / 2 - CustomThreadServices1.Height / 2)
+        Dim dialogLocation As New Point(dialogX, dialogY)
 
-        CustomThreadServices1.Location = idkeep
+        CustomThreadServices1.Location = dialogLocation
         CustomThreadServices1.ShowDialog()
     End Sub
 

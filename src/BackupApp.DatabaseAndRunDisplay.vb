@@ -27,7 +27,7 @@ Partial Public Class BackupApp
     ''' <summary>
     ''' On the first pass, adds the tblSTART record of this backup; LastRowId takes its rowid.
     ''' </summary>
-    Private Sub PECDNR()
+    Private Sub AddBackupRecord()
         If WhichTarget = 1 And DatabaseOK = 1 Then
             Using connect As New SQLiteConnection("Data Source=" & DBfilenamepath)
                 connect.Open()
@@ -47,7 +47,7 @@ Partial Public Class BackupApp
     ''' <summary>
     ''' Readies the copy display: the blinking digits run while ResultLabel keeps this text.
     ''' </summary>
-    Private Sub PECDR()
+    Private Sub PrepareCopyDisplay()
         CopyingPrev = ResultLabel.Text
         InfoLabel.Visible = True
         BlinkerTimer.Interval = 300

@@ -30,7 +30,7 @@ Partial Public Class BackupApp
         HideAllPanels()
 
 
-        Dim foundBitlocker As String = String.Empty
+        Dim removableDriveRoots As String = String.Empty
 
         '\ EXTRA FILE SYSTEM AND HARD DRIVE INFORMATION
 
@@ -51,7 +51,7 @@ Partial Public Class BackupApp
         Dim iRemovable As Integer
         Dim dTotalSize As Integer
         Dim dUsedSpace As Double
-        Dim mTotalSpace As Decimal
+        Dim mUsedSpace As Decimal
         Dim dv As DataView
 
 
@@ -77,10 +77,10 @@ Partial Public Class BackupApp
                                 Using driveLetterQuery As New ManagementObjectSearcher("ASSOCIATORS OF {Win32_DiskPartition.DeviceID='" + xWMIDeviceID2 + "'} WHERE AssocClass = Win32_LogicalDiskToPartition")
                                     For Each driveLetter As ManagementObject In driveLetterQuery.Get()
                                         xWMIDeviceID3 = driveLetter("DeviceID").ToString
-                                        If foundBitlocker = String.Empty Then
-                                            foundBitlocker = xWMIDeviceID3 & "\"
+                                        If removableDriveRoots = String.Empty Then
+                                            removableDriveRoots = xWMIDeviceID3 & "\"
                                         Else
-                                            foundBitlocker = foundBitlocker & "*" & xWMIDeviceID3 & "\"
+                                            removableDriveRoots = removableDriveRoots & "*" & xWMIDeviceID3 & "\"
                                         End If
                                     Next
                                 End Using
@@ -97,7 +97,7 @@ Partial Public Class BackupApp
         dTotalSize = 0
         xFreeSpace = 0
         dUsedSpace = 0
-        mTotalSpace = 0
+        mUsedSpace = 0
         ' Any exception while reading one drive skips only that drive.
         For Each drive As DriveInfo In My.Computer.FileSystem.Drives
             Try
@@ -116,7 +116,7 @@ Partial Public Class BackupApp
                     Try
                         ' This is a substring match of the drive root, such as "E:\", against the
                         ' collected list.
-                        If foundBitlocker.Contains(drive.Name) = True Then
+                        If removableDriveRoots.Contains(drive.Name) = True Then
                             iRemovable = 1
                             Exit Try
                         End If
@@ -137,25 +137,25 @@ Partial Public Class BackupApp
                 ' mixes the two units.
                 xFreeSpace = DriveFreeSpaceFormatted(drive.AvailableFreeSpace)
 
-                mTotalSpace = dTotalSize - xFreeSpace
+                mUsedSpace = dTotalSize - xFreeSpace
 
                 '# Handling small decimal values of SPACE USED
-                If iRemovable = 1 And mTotalSpace < 10 Then
-                    mTotalSpace = DirSizeExact(drive.Name) / 1024 / 1024 / 1024
+                If iRemovable = 1 And mUsedSpace < 10 Then
+                    mUsedSpace = DirSizeExact(drive.Name) / 1024 / 1024 / 1024
                     ' A negative size means the drive could not be read. The whole scan then stops
                     ' with the grid still hidden and unbound, and the busy state is cleared on the
                     ' way out.
-                    If mTotalSpace < 0 Then
+                    If mUsedSpace < 0 Then
                         DisplayInfo("Drive " & drive.Name & " is inaccessible.")
                         formisclosing = 1
                         WindowMessageSender.chgChampThread(False)
                         Return
                     End If
                     ' This keeps a drive with a little content from showing as zero used.
-                    If mTotalSpace > 0 And mTotalSpace < 0.01 Then mTotalSpace = 0.01
+                    If mUsedSpace > 0 And mUsedSpace < 0.01 Then mUsedSpace = 0.01
                     ' The format keeps up to two decimals before the text is converted back to
                     ' Decimal, so 3.456 becomes 3.46 and the floor above still shows as 0.01.
-                    mTotalSpace = mTotalSpace.ToString("######0.##")
+                    mUsedSpace = mUsedSpace.ToString("######0.##")
                 End If
 
                 dUsedSpace = drive.TotalSize - drive.AvailableFreeSpace
@@ -171,7 +171,7 @@ Partial Public Class BackupApp
                 ' Values must follow the column order defined above. The "FreeSpaceFormatted"
                 ' column receives used gigabytes and the "AvailableFreeSpace" column receives free
                 ' gigabytes, and OnSelectionChanged reads them in that sense.
-                dsDrives.Rows.Add(rowIndexID, drive.Name, drive.VolumeLabel, dTotalSize, iRemovable, dUsedSpace, serial2, mTotalSpace, xFreeSpace)
+                dsDrives.Rows.Add(rowIndexID, drive.Name, drive.VolumeLabel, dTotalSize, iRemovable, dUsedSpace, serial2, mUsedSpace, xFreeSpace)
                 rowIndexID = rowIndexID + 1
 
             Catch ex As Exception
@@ -291,11 +291,10 @@ Partial Public Class BackupApp
             RowIndex = DriveGrid.SelectedCells.Item(p).RowIndex
 
             SourceLabel.Text = DriveGrid.Rows(RowIndex).Cells("DriveLetterCollection").Value
-            AvailableSpace = DriveGrid.Rows(RowIndex).Cells("DriveFreeSpaceFormattedCollection").Value
+            SourceUsedSpace = DriveGrid.Rows(RowIndex).Cells("DriveFreeSpaceFormattedCollection").Value
             UniqueVolumeID = DriveGrid.Rows(RowIndex).Cells("DriveVolumeSerialCollection").Value
 
-            ' SerialPartTwo receives the used-bytes value of the chosen drive.
-            SerialPartTwo = DriveGrid.Rows(RowIndex).Cells("DriveUsedSpaceCollection").Value
+            SourceUsedBytes = DriveGrid.Rows(RowIndex).Cells("DriveUsedSpaceCollection").Value
 
             xValue = DriveGrid.Rows(RowIndex).Cells("DriveVolumeLabelCollection").Value
 
@@ -312,7 +311,7 @@ Partial Public Class BackupApp
 
         If SourceLabel.Text = "NIL" Then
             ' With no source chosen, all checks are skipped and only the name is cleared.
-            GoTo chicken
+            GoTo SourceChecked
         End If
 
         If UniqueVolumeID = String.Empty Then
@@ -343,8 +342,8 @@ Partial Public Class BackupApp
         End If
 
 
-        ' AvailableSpace holds the used-gigabyte column, so a source showing 0 GB used is refused.
-        If AvailableSpace = 0 Then
+        ' SourceUsedSpace holds the used-gigabyte column, so a source showing 0 GB used is refused.
+        If SourceUsedSpace = 0 Then
             letter = StringDecoder.DecodeString(975637829) & SourceLabel.Text & StringDecoder.DecodeString(975637818)
             letter = letter & Environment.NewLine & Environment.NewLine & StringDecoder.DecodeString(975637781)
 
@@ -379,7 +378,7 @@ Partial Public Class BackupApp
                 ' Another drive must have more than 5% more free gigabytes than the source's used
                 ' gigabytes. For a source with 200 used, some other row needs over 210 free. The
                 ' source's own row is skipped.
-                If DriveGrid.Rows(v).Cells("DriveAvailableFreeSpaceCollection").Value - AvailableSpace > Convert.ToDouble(AvailableSpace) * 0.05 Then
+                If DriveGrid.Rows(v).Cells("DriveAvailableFreeSpaceCollection").Value - SourceUsedSpace > Convert.ToDouble(SourceUsedSpace) * 0.05 Then
                     OKindicator = 1
                     Exit For
                 End If
@@ -389,7 +388,7 @@ Partial Public Class BackupApp
 
         If OKindicator = 0 Then
             SourceLabel.Text = "NIL"
-            letter = "Free space reported for drive " & AvailableSpace & " GB totals the same space level as the free space of all other available drives." & vbNewLine & vbNewLine & _
+            letter = "Free space reported for drive " & SourceUsedSpace & " GB totals the same space level as the free space of all other available drives." & vbNewLine & vbNewLine & _
        "By basic backup logic, one drive alone cannot be source enough for its own minimal backup operation."
             letter = letter & Environment.NewLine & Environment.NewLine & "Your backing up operation has been cancelled, 'till at least one more drive is inserted with a free space larger than source's free space."
 
@@ -401,7 +400,7 @@ Partial Public Class BackupApp
             Return
         End If
 
-chicken:
+SourceChecked:
 
         If SourceLabel.Text = "NIL" Then
             ChosenSourceLetterName = String.Empty
@@ -409,10 +408,9 @@ chicken:
 
             DisplayInfo("Now displaying source drive size. One moment...")
 
-            ' SerialPartOne holds the file count of the source, not a serial.
-            SerialPartOne = CountFilesRecursive(SourceLabel.Text)
+            SourceFileCount = CountFilesRecursive(SourceLabel.Text)
 
-            DisplayInfo(SerialPartOne & StringDecoder.DecodeString(975637037) & SourceLabel.Text & Environment.NewLine & Environment.NewLine & StringDecoder.DecodeString(975637001))
+            DisplayInfo(SourceFileCount & StringDecoder.DecodeString(975637037) & SourceLabel.Text & Environment.NewLine & Environment.NewLine & StringDecoder.DecodeString(975637001))
             SourceChosenPanel.Visible = True
 
             AttentionBlinker(SourceLabel)

@@ -49,14 +49,14 @@ Partial Public Class BackupApp
         Try
             ' When measuring fails, the catch below leaves both bars at their last values until
             ' the next tick.
-            _pendingValue = DirSizeExact(OutputDirTarget)
+            _targetSize = DirSizeExact(OutputDirTarget)
 
             ' A zero size means nothing has arrived yet, so the panels stay hidden until the first
             ' bytes land.
-            If _pendingValue > 0 Then
+            If _targetSize > 0 Then
                 ' Holds the percent still to copy, not the percent done. Example: 300 MB of 1200
                 ' MB copied gives Int(25) = 25, so this is 75 and the bar below gets 25.
-                _progressMaximum = 100 - Int((_pendingValue / SourceDirSize) * 100)
+                _percentRemaining = 100 - Int((_targetSize / SourceDirSize) * 100)
 
                 DetailsPanel.Visible = True
                 ' The text "NIL" marks a target that is not chosen, so its bar and percent label
@@ -73,8 +73,8 @@ Partial Public Class BackupApp
                 ' Only the value 1 drives the primary bar; any other value updates the secondary
                 ' bar.
                 If WhichTarget = 1 Then
-                    PrimaryPercentLabel.Text = _progressMaximum
-                    ProgressBarValue = Int(100 - _progressMaximum)
+                    PrimaryPercentLabel.Text = _percentRemaining
+                    ProgressBarValue = Int(100 - _percentRemaining)
                     ' The target can grow past the source size, which makes the remaining percent
                     ' negative. Clamping matters because setting Value outside the bar's
                     ' Minimum..Maximum throws ArgumentOutOfRangeException.
@@ -85,8 +85,8 @@ Partial Public Class BackupApp
                     End If
                     PrimaryProgressBar.Value = ProgressBarValue
                 Else
-                    SecondaryPercentLabel.Text = _progressMaximum
-                    ProgressBarValue = Int(100 - _progressMaximum)
+                    SecondaryPercentLabel.Text = _percentRemaining
+                    ProgressBarValue = Int(100 - _percentRemaining)
                     If ProgressBarValue < 0 Then
                         ProgressBarValue = 0
                     ElseIf ProgressBarValue > 100 Then

@@ -4,7 +4,7 @@ Imports System.IO
 Partial Public Class BackupApp
     Inherits System.Windows.Forms.Form
 
-    Private Sub SourceCellClick(ByVal e As Object, ByVal e1 As System.EventArgs) Handles Target1Button.Click
+    Private Sub Target1CellClick(ByVal e As Object, ByVal e1 As System.EventArgs) Handles Target1Button.Click
 
         DummyButton.Focus()
 
@@ -38,7 +38,7 @@ Partial Public Class BackupApp
             DriveGrid.ClearSelection()
             Exit Sub
         Else
-            If SelectedSourceSize > AvailableSpace Then
+            If SelectedSourceSize > SourceUsedSpace Then
 
                 TargetChosenPanel.Visible = True
                 ValidateSelection(1)
@@ -70,7 +70,7 @@ Partial Public Class BackupApp
         WindowMessageSender.chgChampThread(False)
 
     End Sub
-    Private Sub TargetCellClick(ByVal e As Object, ByVal e1 As System.EventArgs) Handles Target2Button.Click
+    Private Sub Target2CellClick(ByVal e As Object, ByVal e1 As System.EventArgs) Handles Target2Button.Click
 
         DummyButton.Focus()
 
@@ -140,7 +140,7 @@ Partial Public Class BackupApp
                 Exit Sub
             End If
 
-            If SelectedTargetSize > AvailableSpace Then
+            If SelectedTargetSize > SourceUsedSpace Then
 
                 TargetChosenPanel.Visible = True
                 ValidateSelection(2)
@@ -311,14 +311,14 @@ Partial Public Class BackupApp
                 If BackupTarget1Label.Text <> StringDecoder.DecodeString(975635663) Then
                     'initial target backup exists to some extent at least
 
-                    OutputDirTarget = BackupTarget1Label.Text & R4PtargetDirName
+                    OutputDirTarget = BackupTarget1Label.Text & BackupFolderName
 
                     OutputDirTarget = OutputDirTarget & "Files of " & ChosenSourceLetterName
 
-                    ' The serial parts are Doubles, so they are turned into text with the current
-                    ' culture, and a fractional value would add a decimal separator to the folder
-                    ' name.
-                    OutputDirTarget = OutputDirTarget & "." & UniqueVolumeID & "." & SerialPartOne & "." & SerialPartTwo
+                    ' The file count and used bytes are Doubles, so they are turned into text with
+                    ' the current culture, and a fractional value would add a decimal separator to
+                    ' the folder name.
+                    OutputDirTarget = OutputDirTarget & "." & UniqueVolumeID & "." & SourceFileCount & "." & SourceUsedBytes
 
                     If Directory.Exists(OutputDirTarget) Then
 
@@ -397,11 +397,11 @@ Partial Public Class BackupApp
                 If BackupTarget2Label.Text <> StringDecoder.DecodeString(975635663) Then
                     'initial target backup exists to some extent at least
 
-                    OutputDirTarget = BackupTarget2Label.Text & R4PtargetDirName
+                    OutputDirTarget = BackupTarget2Label.Text & BackupFolderName
 
                     OutputDirTarget = OutputDirTarget & "Files of " & ChosenSourceLetterName
 
-                    OutputDirTarget = OutputDirTarget & "." & UniqueVolumeID & "." & SerialPartOne & "." & SerialPartTwo
+                    OutputDirTarget = OutputDirTarget & "." & UniqueVolumeID & "." & SourceFileCount & "." & SourceUsedBytes
 
                     If Directory.Exists(OutputDirTarget) Then
 
@@ -567,33 +567,33 @@ Partial Public Class BackupApp
     End Sub
 
     ''' <summary>
-    ''' Runs on the worker thread, so PECDNR and PECDR go through Me.Invoke, which runs them on the
-    ''' UI thread and waits for each to finish before the copy starts.
+    ''' Runs on the worker thread, so AddBackupRecord and PrepareCopyDisplay go through Me.Invoke,
+    ''' which runs them on the UI thread and waits for each to finish before the copy starts.
     ''' </summary>
     Private Sub BackupWorkerDoWork(ByVal e As Object, ByVal e1 As System.ComponentModel.DoWorkEventArgs) Handles bgwWorker.DoWork
 
         ' Any value other than 1 writes to the Target 2 drive. StartBackupClick always sets 1
         ' before starting the worker.
         If WhichTarget = 1 Then
-            OutputDirTarget = Invoke(Function() BackupTarget1Label.Text) & R4PtargetDirName
+            OutputDirTarget = Invoke(Function() BackupTarget1Label.Text) & BackupFolderName
         Else
-            OutputDirTarget = Invoke(Function() BackupTarget2Label.Text) & R4PtargetDirName
+            OutputDirTarget = Invoke(Function() BackupTarget2Label.Text) & BackupFolderName
         End If
 
         ' This path must be built exactly as in StartBackupClick, or the existence and size checks
         ' there look at a different folder from the one written here. For example, with target
-        ' "E:\", R4PtargetDirName "Backups\", letter "C", volume ID "V1" and serial parts 12 and
-        ' 34, the path is "E:\Backups\Files of C.V1.12.34".
+        ' "E:\", BackupFolderName "Backups\", letter "C", volume ID "V1", file count 12 and used
+        ' bytes 34, the path is "E:\Backups\Files of C.V1.12.34".
         OutputDirTarget = OutputDirTarget & "Files of " & ChosenSourceLetterName
 
-        OutputDirTarget = OutputDirTarget & "." & UniqueVolumeID & "." & SerialPartOne & "." & SerialPartTwo
+        OutputDirTarget = OutputDirTarget & "." & UniqueVolumeID & "." & SourceFileCount & "." & SourceUsedBytes
 
-        Me.Invoke(New UiCallback(AddressOf PECDNR))
+        Me.Invoke(New UiCallback(AddressOf AddBackupRecord))
 
         FirstMediaFileFound = 0
 
 
-        Me.Invoke(New UiCallback(AddressOf PECDR))
+        Me.Invoke(New UiCallback(AddressOf PrepareCopyDisplay))
 
         CopyDirectory(Invoke(Function() SourceLabel.Text), OutputDirTarget)
 

@@ -57,9 +57,9 @@ Partial Public Class BackupApp
     ''' </summary>
     Public FoobarNow As Integer = 0
     Public LastRowId As Object
-    Dim _isBackupRunning As Boolean
+    Dim _isDragging As Boolean
     Dim _dragOffsetX As Integer
-    Dim _copiedFileCount As Integer
+    Dim _dragOffsetY As Integer
     Public FirstMediaFileFound As Integer = 0
     Public BackupChampionBlinker As Integer = 0
     ''' <summary>
@@ -76,7 +76,7 @@ Partial Public Class BackupApp
     Public WithEvents TimerCopyProgress As New System.Windows.Forms.Timer 'timers for timing stuff
     Public CopyingPrev As String
     Public formisclosing As Integer = 0
-    Public R4PtargetDirName As String = "BackupChampion"
+    Public BackupFolderName As String = "BackupChampion"
     Public OutputDirTarget As String 'location of where to start the backup
     Public WhichTarget As Integer = 1
     Public ChosenSourceLetterName As String = String.Empty
@@ -88,9 +88,9 @@ Partial Public Class BackupApp
     Public RowIndexSource As Integer = -1
     Public Target1IndexSource As Integer = -1
     Public Target2IndexSource As Integer = -1
-    Dim _progressMaximum As Integer = 100
-    Dim _pendingValue As Object = 0
-    Dim AvailableSpace As Decimal = 0
+    Dim _percentRemaining As Integer = 100
+    Dim _targetSize As Object = 0
+    Dim SourceUsedSpace As Decimal = 0
     Dim SelectedSourceSize As Decimal = 0
     Dim SelectedTargetSize As Decimal = 0
     Dim SourceDirSize As Long = 0
@@ -98,8 +98,8 @@ Partial Public Class BackupApp
     ''' These are Double rather than an integer type, so large values do not overflow. They are not
     ''' held exactly past 2^53.
     ''' </summary>
-    Dim SerialPartOne As Double = 0
-    Dim SerialPartTwo As Double = 0
+    Dim SourceFileCount As Double = 0
+    Dim SourceUsedBytes As Double = 0
     Dim _closeConfirmed As Integer = 0
 
     ''' <summary>

@@ -15,7 +15,7 @@ Public Class BackupRunTests
         window.WhichTarget = 1
         window.formisclosing = 0
         Ui.SetMember(window, "SourceDirSize", BackupApp.DirSizeExact(source))
-        Return window.R4PtargetDirName & "Files of C.V1.0.0"
+        Return window.BackupFolderName & "Files of C.V1.0.0"
     End Function
 
     Private Shared Sub Write(ByVal file As String, ByVal size As Integer)
