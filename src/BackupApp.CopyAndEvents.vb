@@ -446,7 +446,7 @@ Partial Public Class BackupApp
                   titleBoxQuestion, _
                    msgboxwinwidth)
 
-            Dim dlgResult2 As DialogResult = yesMessageBox.ShowDialog()
+            yesMessageBox.ShowDialog()
         End If
     End Sub
 
@@ -467,7 +467,7 @@ Partial Public Class BackupApp
                   titleBoxQuestion, _
                    msgboxwinwidth)
 
-            Dim dlgResult2 As DialogResult = yesMessageBox.ShowDialog()
+            yesMessageBox.ShowDialog()
         End If
     End Sub
 
@@ -485,7 +485,7 @@ Partial Public Class BackupApp
                 titlewarning2, _
                 msgboxwidth2)
 
-            Dim dlgResult1 = warningMessageBox.ShowDialog() 'Display the warnings
+            warningMessageBox.ShowDialog() 'Display the warnings
 
 
         Else ' the BackupChampion program can close
@@ -604,7 +604,7 @@ Partial Public Class BackupApp
                 titlewarning, _
                 msgboxwidth)
 
-            Dim dlgResult1 = warningMessageBox.ShowDialog() 'Display the warnings
+            warningMessageBox.ShowDialog() 'Display the warnings
 
         End If
     End Sub
@@ -673,7 +673,7 @@ Partial Public Class BackupApp
                         For bitIndex As Integer = 0 To 25
                             If Math.Pow(2, bitIndex) = volume.dbcv_unitmask Then
                                 Dim driveName As String = Chr(65 + bitIndex) & StringDecoder.DecodeString(975641506)
-                                DisplayInfo(StringDecoder.DecodeString(975641515) & driveName.ToString & StringDecoder.DecodeString(975641486))
+                                DisplayInfo(StringDecoder.DecodeString(975641515) & driveName & StringDecoder.DecodeString(975641486))
                                 Exit For
                             End If
                         Next
@@ -687,7 +687,7 @@ Partial Public Class BackupApp
                         For removedBitIndex As Integer = 0 To 25
                             If Math.Pow(2, removedBitIndex) = removedVolume.dbcv_unitmask Then
                                 Dim removedDriveName As String = Chr(65 + removedBitIndex) & StringDecoder.DecodeString(975641506)
-                                DisplayInfo(StringDecoder.DecodeString(975641515) & removedDriveName.ToString & StringDecoder.DecodeString(975640676))
+                                DisplayInfo(StringDecoder.DecodeString(975641515) & removedDriveName & StringDecoder.DecodeString(975640676))
                                 Exit For
                             End If
                         Next

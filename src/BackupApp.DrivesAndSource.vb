@@ -130,7 +130,6 @@ Partial Public Class BackupApp
                 ' (1000-based). CInt rounds half to even. For example, 500,107,862,016 bytes is
                 ' 62.51 × 8 GB, which rounds to 63, giving 504.
                 dTotalSize = CInt(drive.TotalSize / 1000 / 1000 / 1000 / 8)
-                dTotalSize = Convert.ToInt32(Math.Round(New Decimal((dTotalSize))))
                 dTotalSize = dTotalSize * 8
 
                 ' Free space is in binary gigabytes (1024-based), so used space on the next line
@@ -270,7 +269,7 @@ Partial Public Class BackupApp
             "Then, to select as source, invoke this option again."
 
             Dim argBox As New TimedNoticeForm(letter, "Source Drive:", "2")
-            Dim coring2 As DialogResult = argBox.ShowDialog()
+            argBox.ShowDialog()
             SourceLabel.Text = "NIL"
             WindowMessageSender.chgChampThread(False)
             ConfirmSourceButton.Visible = False
@@ -320,7 +319,7 @@ Partial Public Class BackupApp
             "Operation cancelled, please try another drive."
 
             Dim argBox As New TimedNoticeForm(letter, "Source Drive:", "2")
-            Dim coring5 As DialogResult = argBox.ShowDialog()
+            argBox.ShowDialog()
             SourceLabel.Text = "NIL"
             WindowMessageSender.chgChampThread(False)
             ConfirmSourceButton.Visible = False
@@ -334,7 +333,7 @@ Partial Public Class BackupApp
             letter = "The menu option has been reset. Operation cancelled, leaving your Source options unchanged."
 
             Dim argBox As New TimedNoticeForm(letter, "Source Drive:", "2")
-            Dim coring4 As DialogResult = argBox.ShowDialog()
+            argBox.ShowDialog()
             WindowMessageSender.chgChampThread(False)
             ConfirmSourceButton.Visible = False
             DriveGrid.ClearSelection()
@@ -348,7 +347,7 @@ Partial Public Class BackupApp
             letter = letter & Environment.NewLine & Environment.NewLine & StringDecoder.DecodeString(975637781)
 
             Dim argBox As New TimedNoticeForm(letter, "Source Drive:", "2")
-            Dim coring1 As DialogResult = argBox.ShowDialog()
+            argBox.ShowDialog()
             SourceLabel.Text = "NIL"
             WindowMessageSender.chgChampThread(False)
             ConfirmSourceButton.Visible = False
@@ -363,7 +362,7 @@ Partial Public Class BackupApp
             letter = letter & Environment.NewLine & Environment.NewLine & StringDecoder.DecodeString(975638009)
 
             Dim argBox As New TimedNoticeForm(letter, "Source Drive:", "2")
-            Dim coring3 As DialogResult = argBox.ShowDialog()
+            argBox.ShowDialog()
             SourceLabel.Text = "NIL"
             WindowMessageSender.chgChampThread(False)
             ConfirmSourceButton.Visible = False
@@ -393,7 +392,7 @@ Partial Public Class BackupApp
             letter = letter & Environment.NewLine & Environment.NewLine & "Your backing up operation has been cancelled, 'till at least one more drive is inserted with a free space larger than source's free space."
 
             Dim argBox As New TimedNoticeForm(letter, "Source Drive:", "2")
-            Dim coring4 As DialogResult = argBox.ShowDialog()
+            argBox.ShowDialog()
             WindowMessageSender.chgChampThread(False)
             ConfirmSourceButton.Visible = False
             DriveGrid.ClearSelection()
@@ -464,7 +463,7 @@ SourceChecked:
             Dim letter As String = "There's no source selected. Select a source by choosing a row corresponding to the drive of your preference."
 
             Dim argBox As New TimedNoticeForm(letter, "Source Drive:", "2")
-            Dim coring As DialogResult = argBox.ShowDialog()
+            argBox.ShowDialog()
             Return
         End If
 
@@ -474,7 +473,7 @@ SourceChecked:
             letter = letter & Environment.NewLine & Environment.NewLine & StringDecoder.DecodeString(975637356)
 
             Dim argBox As New TimedNoticeForm(letter, "Source Drive:", "2")
-            Dim coring1 As DialogResult = argBox.ShowDialog()
+            argBox.ShowDialog()
             Return
         End If
 
@@ -484,7 +483,7 @@ SourceChecked:
             letter = letter & Environment.NewLine & Environment.NewLine & StringDecoder.DecodeString(975637256)
 
             Dim argBox As New TimedNoticeForm(letter, "Source Drive:", "2")
-            Dim coring2 As DialogResult = argBox.ShowDialog()
+            argBox.ShowDialog()
             Return
         End If
 
@@ -495,7 +494,7 @@ SourceChecked:
                 Dim letter As String = StringDecoder.DecodeString(975637447)
 
                 Dim argBox As New TimedNoticeForm(letter, "Source Drive:", "2")
-                Dim coring3 As DialogResult = argBox.ShowDialog()
+                argBox.ShowDialog()
                 Return
             End If
         End If
@@ -506,7 +505,7 @@ SourceChecked:
             letter1 = letter1 & Environment.NewLine & Environment.NewLine & StringDecoder.DecodeString(975637256)
 
             Dim argBox1 As New TimedNoticeForm(letter1, "Source Drive:", "2")
-            Dim coring4 As DialogResult = argBox1.ShowDialog()
+            argBox1.ShowDialog()
             Return
         End If
 
@@ -558,7 +557,7 @@ SourceChecked:
             CustomThreadServices1.PlayTone(400)
             Dim letter As String = StringDecoder.DecodeString(975636539)
             Dim argBox As New TimedNoticeForm(letter, "Source Drive:", "2")
-            Dim answer As DialogResult = argBox.ShowDialog()
+            argBox.ShowDialog()
         End If
     End Sub
 

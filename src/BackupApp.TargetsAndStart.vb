@@ -30,7 +30,7 @@ Partial Public Class BackupApp
             Dim msg As String
             msg = "You have selected the same drive, as Backup Source." & System.Environment.NewLine & System.Environment.NewLine & "Backup Source of the database cannot be selected as a target."
             Dim attnm As New TimedNoticeForm(msg, "OK", "CAUTION")
-            Dim r As DialogResult = attnm.ShowDialog
+            attnm.ShowDialog()
             WindowMessageSender.chgChampThread(False)
 
             Target1Button.Visible = False
@@ -58,7 +58,7 @@ Partial Public Class BackupApp
                 Dim msg As String = "The  Selected Target Drive does not have Sufficient Space to Back Up Your Files."
                 msg = msg & System.Environment.NewLine & System.Environment.NewLine & "Please select Another target drive"
                 Dim attn As New TimedNoticeForm(msg, "OK", "CAUTION")
-                Dim r As DialogResult = attn.ShowDialog
+                attn.ShowDialog()
 
                 Target1Button.Visible = False
                 WorkingOnItLabel.Visible = False
@@ -95,7 +95,7 @@ Partial Public Class BackupApp
             msg2 = StringDecoder.DecodeString(975636756)
             msg2 = msg2 & System.Environment.NewLine & System.Environment.NewLine & StringDecoder.DecodeString(975637256)
             Dim attn1 As New TimedNoticeForm(msg2, "OK", "CAUTION")
-            Dim u1 As DialogResult = attn1.ShowDialog
+            attn1.ShowDialog()
 
             Exit Sub
 
@@ -126,7 +126,7 @@ Partial Public Class BackupApp
                 msg = StringDecoder.DecodeString(975637307)
                 msg = msg & System.Environment.NewLine & System.Environment.NewLine & StringDecoder.DecodeString(975637256)
                 Dim attnm As New TimedNoticeForm(msg, "OK", "CAUTION")
-                Dim r As DialogResult = attnm.ShowDialog
+                attnm.ShowDialog()
                 Exit Sub
             End If
 
@@ -136,7 +136,7 @@ Partial Public Class BackupApp
                 msg = StringDecoder.DecodeString(975636927)
                 msg = msg & System.Environment.NewLine & System.Environment.NewLine & StringDecoder.DecodeString(975637256)
                 Dim attnm As New TimedNoticeForm(msg, "OK", "CAUTION")
-                Dim r As DialogResult = attnm.ShowDialog
+                attnm.ShowDialog()
                 Exit Sub
             End If
 
@@ -158,7 +158,7 @@ Partial Public Class BackupApp
                 Dim msg As String = "The  Selected Second Target Drive does not have Sufficient Space to Back Up Your Files."
                 msg = msg & System.Environment.NewLine & System.Environment.NewLine & "Please select Another target drive or deselect Target 2 by selecting what it already has."
                 Dim attn As New TimedNoticeForm(msg, "OK", "CAUTION")
-                Dim r As DialogResult = attn.ShowDialog
+                attn.ShowDialog()
 
             End If
 
@@ -230,7 +230,7 @@ Partial Public Class BackupApp
 
             Dim msg As String = "You will Lose Any Changes you Made, if you Recall an Existing Project Now"
             Dim attn As New TimedNoticeForm(msg, "OK", "CAUTION")
-            Dim r As DialogResult = attn.ShowDialog
+            attn.ShowDialog()
 
             Exit Sub
 
@@ -240,7 +240,7 @@ Partial Public Class BackupApp
 
             Dim msg As String = StringDecoder.DecodeString(975640277)
             Dim attn As New TimedNoticeForm(msg, "OK", "CAUTION")
-            Dim r As DialogResult = attn.ShowDialog
+            attn.ShowDialog()
 
             Exit Sub
         End If
@@ -249,7 +249,7 @@ Partial Public Class BackupApp
 
             Dim msg As String = StringDecoder.DecodeString(975640277)
             Dim attn As New TimedNoticeForm(msg, "OK", "CAUTION")
-            Dim r As DialogResult = attn.ShowDialog
+            attn.ShowDialog()
 
             Exit Sub
         End If
@@ -261,7 +261,7 @@ Partial Public Class BackupApp
             Dim msg As String = StringDecoder.DecodeString(975640253)
             msg = msg & System.Environment.NewLine & System.Environment.NewLine & StringDecoder.DecodeString(975640386)
             Dim attn As New TimedNoticeForm(msg, "OK", "CAUTION")
-            Dim r As DialogResult = attn.ShowDialog
+            attn.ShowDialog()
             ResultLabel.Visible = True
             DisplayInfo(StringDecoder.DecodeString(975640348))
             ConfirmClose()
@@ -338,7 +338,7 @@ Partial Public Class BackupApp
                             Dim msg As String = "The Contents of the Selected Backup Source H.D. Seem to Already be backed up."
                             msg = msg & System.Environment.NewLine & System.Environment.NewLine & "You will need to make a change in the files within your selected H.D. or modify the bookmark that defines how your files are selected, for your Base Backup to be performed."
                             Dim attna As New TimedNoticeForm(msg, "OK", "CAUTION")
-                            Dim r1 As DialogResult = attna.ShowDialog
+                            attna.ShowDialog()
                             ScanDrivesButton.PerformClick()
                             DummyButton.Focus()
 
@@ -417,7 +417,7 @@ Partial Public Class BackupApp
                             Dim msg As String = "Contents of the Selected Backup Source HD Seem to Already Be Backed Up."
                             msg = msg & System.Environment.NewLine & System.Environment.NewLine & "You will need to make a change in the files within your selected H.D. or modify the bookmark that defines how your files are selected, for your Base Backup to be performed."
                             Dim attnb As New TimedNoticeForm(msg, "OK", "CAUTION")
-                            Dim r2 As DialogResult = attnb.ShowDialog
+                            attnb.ShowDialog()
                             Exit Sub
                         Else
                             'they are not identical and the backup can go ahead if user wants to.
@@ -494,7 +494,7 @@ Partial Public Class BackupApp
                     Dim msg As String = "Cannot start Second Copy while the First is Still Running. Wait OR Cancel Now."
                     msg = msg & System.Environment.NewLine & System.Environment.NewLine & "Totally Restart the App if you choose Cancel."
                     Dim attn As New TimedNoticeForm(msg, "OK", "CAUTION")
-                    Dim r As DialogResult = attn.ShowDialog
+                    attn.ShowDialog()
 
                 End If
 
@@ -507,7 +507,7 @@ Partial Public Class BackupApp
             Dim msg As String = "Back Up Sources are Not Registered in the datagridview data base table."
             msg = msg & System.Environment.NewLine & System.Environment.NewLine & "Stop. Set-up Backup Sources Now. Do not push any buttons."
             Dim attn As New TimedNoticeForm(msg, "OK", "CAUTION")
-            Dim r As DialogResult = attn.ShowDialog
+            attn.ShowDialog()
 
         End If
 

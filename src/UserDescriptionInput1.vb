@@ -54,7 +54,7 @@ Public Class UserDescriptionInput1
     ''' an empty entry.
     ''' </summary>
     Public Sub GetProjectNames()
-        If BackupApp.DatabaseOK = 1 Or BackupApp.DatabaseOK = 1 Then
+        If BackupApp.DatabaseOK = 1 Then
             ' Cleared first so repeated calls do not duplicate entries; if the query fails the
             ' list stays empty.
             ComboBoxProjectNames.Items.Clear()
@@ -93,7 +93,7 @@ Public Class UserDescriptionInput1
     Public Sub PreviousValues(whichrowID As Object)
 
         Dim myrowID As Object = Int(whichrowID)
-        If (BackupApp.DatabaseOK = 1 Or BackupApp.DatabaseOK = 1) And myrowID > 0 Then
+        If BackupApp.DatabaseOK = 1 And myrowID > 0 Then
             ' Runs before the loading indicator is switched on, since GetProjectNames switches it
             ' off when it finishes.
             GetProjectNames()
@@ -112,8 +112,6 @@ Public Class UserDescriptionInput1
                 connect = New SQLiteConnection(connection)
                 command = New SQLiteCommand(connect)
                 connect.Open()
-                command.Connection = connect
-                command.CommandText = Sql
                 command.Connection = connect
                 command.CommandText = Sql
                 dreader = command.ExecuteReader()
@@ -157,7 +155,7 @@ Public Class UserDescriptionInput1
     Public Sub EditValues()
 
         Dim myrowID As Double = LastRowID
-        If (BackupApp.DatabaseOK = 1 Or BackupApp.DatabaseOK = 1) And myrowID > 0 Then
+        If BackupApp.DatabaseOK = 1 And myrowID > 0 Then
             GetProjectNames()
             WindowMessageSender.chgChampThread(True)
             LBLmoveon.Visible = False
@@ -172,8 +170,6 @@ Public Class UserDescriptionInput1
                 connect = New SQLiteConnection(connection)
                 command = New SQLiteCommand(connect)
                 connect.Open()
-                command.Connection = connect
-                command.CommandText = Sql
                 command.Connection = connect
                 command.CommandText = Sql
                 dreader = command.ExecuteReader()
