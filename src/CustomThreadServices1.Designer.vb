@@ -31,7 +31,7 @@ Partial Class CustomThreadServices1
         Me.BTN100 = New System.Windows.Forms.Button
         Me.BTN75 = New System.Windows.Forms.Button
         Me.BTN50 = New System.Windows.Forms.Button
-        Me.NTN25 = New System.Windows.Forms.Button
+        Me.BTN25 = New System.Windows.Forms.Button
         Me.BTNmute = New System.Windows.Forms.Button
         CType(Me.NumericUpDown1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
@@ -107,14 +107,14 @@ Partial Class CustomThreadServices1
         Me.BTN50.Text = "1000 Freqcy , Lvl 50%"
         Me.BTN50.UseVisualStyleBackColor = True
         '
-        'NTN25
+        'BTN25
         '
-        Me.NTN25.Location = New System.Drawing.Point(98, 224)
-        Me.NTN25.Name = "NTN25"
-        Me.NTN25.Size = New System.Drawing.Size(98, 33)
-        Me.NTN25.TabIndex = 234
-        Me.NTN25.Text = "2000 Freqcy , Lvl 25%"
-        Me.NTN25.UseVisualStyleBackColor = True
+        Me.BTN25.Location = New System.Drawing.Point(98, 224)
+        Me.BTN25.Name = "BTN25"
+        Me.BTN25.Size = New System.Drawing.Size(98, 33)
+        Me.BTN25.TabIndex = 234
+        Me.BTN25.Text = "2000 Freqcy , Lvl 25%"
+        Me.BTN25.UseVisualStyleBackColor = True
         '
         'BTNmute
         '
@@ -133,7 +133,7 @@ Partial Class CustomThreadServices1
         Me.ClientSize = New System.Drawing.Size(242, 415)
         Me.ControlBox = False
         Me.Controls.Add(Me.BTNmute)
-        Me.Controls.Add(Me.NTN25)
+        Me.Controls.Add(Me.BTN25)
         Me.Controls.Add(Me.BTN50)
         Me.Controls.Add(Me.BTN75)
         Me.Controls.Add(Me.BTN100)
@@ -162,6 +162,6 @@ Partial Class CustomThreadServices1
     Friend WithEvents BTN100 As System.Windows.Forms.Button
     Friend WithEvents BTN75 As System.Windows.Forms.Button
     Friend WithEvents BTN50 As System.Windows.Forms.Button
-    Friend WithEvents NTN25 As System.Windows.Forms.Button
+    Friend WithEvents BTN25 As System.Windows.Forms.Button
     Friend WithEvents BTNmute As System.Windows.Forms.Button
 End Class

@@ -130,7 +130,7 @@ Public Class CustomThreadServices1
 
     End Sub
 
-    Private Sub NTN25_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NTN25.Click
+    Private Sub NTN25_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN25.Click
 
         Me.NumericUpDown1.Value = 25
         Me.NumericUpDown1.Refresh()  ' Rezets the control...
@@ -166,9 +166,9 @@ Public Class CustomThreadServices1
 
         BackupApp.HintToolTip.SetToolTip(BackupApp.SettingsButton, "Beep Volume is currently at " + Me.NumericUpDown1.Value.ToString + " %")
 
-        Dim sdbfilename As String
-        Dim connectm_mFilescan As SQLiteConnection = Nothing
-        Dim cellcommand As SQLite.SQLiteCommand
+        Dim strCon As String
+        Dim connect As SQLiteConnection = Nothing
+        Dim command As SQLite.SQLiteCommand
         Dim sql_mainstring As String
 
         If BackupApp.DatabaseOK = 1 Then
@@ -179,20 +179,20 @@ Public Class CustomThreadServices1
                 ' Without a WHERE clause, this updates every row in MainDATATB.
                 sql_mainstring = "UPDATE MainDATATB SET BeepLevel=@BeepLevel"
 
-                sdbfilename = "Data Source=" & BackupApp.DBfilenamepath
+                strCon = "Data Source=" & BackupApp.DBfilenamepath
 
-                connectm_mFilescan = New SQLiteConnection(sdbfilename)
-                cellcommand = New SQLite.SQLiteCommand(connectm_mFilescan)
+                connect = New SQLiteConnection(strCon)
+                command = New SQLite.SQLiteCommand(connect)
 
-                connectm_mFilescan.Open()
-                cellcommand.Connection = connectm_mFilescan
-                cellcommand.CommandText = sql_mainstring
-                cellcommand.Parameters.AddWithValue("@BeepLevel", CStr(Me.NumericUpDown1.Value))
-                cellcommand.ExecuteNonQuery()
-                connectm_mFilescan.Close()
+                connect.Open()
+                command.Connection = connect
+                command.CommandText = sql_mainstring
+                command.Parameters.AddWithValue("@BeepLevel", CStr(Me.NumericUpDown1.Value))
+                command.ExecuteNonQuery()
+                connect.Close()
 
             Catch ex As Exception
-                If connectm_mFilescan IsNot Nothing Then connectm_mFilescan.Close()
+                If connect IsNot Nothing Then connect.Close()
             End Try
 
         End If

@@ -4,7 +4,7 @@ Imports System.Data.SqlClient
 Imports System.Data.SQLite
 ''' <summary>
 ''' Dialog for the Description and Project of one tblSTART row; LastRowID picks the row saved,
-''' PreviousRawID the row being browsed.
+''' PreviousRowID the row being browsed.
 ''' </summary>
 Public Class UserDescriptionInput1
     Public LastRowID As Double = 1
@@ -13,7 +13,7 @@ Public Class UserDescriptionInput1
     ''' <summary>
     ''' Field initializers run in order, so this starts at LastRowID's initial value of 1.
     ''' </summary>
-    Public PreviousRawID As Double = LastRowID
+    Public PreviousRowID As Double = LastRowID
     Public DescriptionLast As String = String.Empty
     Public ProjectLast As String = String.Empty
     Public connection As String
@@ -36,11 +36,11 @@ Public Class UserDescriptionInput1
     ''' </summary>
     Public Sub UpdatePrevID()
         If LastRowID > 0 Then
-            PreviousRawID = LastRowID
-            If PreviousRawID < 1 Then
-                PreviousRawID = LastRowID
-            ElseIf PreviousRawID > LastRowID Then
-                PreviousRawID = 1
+            PreviousRowID = LastRowID
+            If PreviousRowID < 1 Then
+                PreviousRowID = LastRowID
+            ElseIf PreviousRowID > LastRowID Then
+                PreviousRowID = 1
             End If
             BTNgoBack.Visible = True
             BTNgoForward.Visible = True
@@ -196,7 +196,7 @@ Public Class UserDescriptionInput1
         End If
     End Sub
     ''' <summary>
-    ''' Saves to LastRowID, not to the browsed PreviousRawID, whatever record is on screen.
+    ''' Saves to LastRowID, not to the browsed PreviousRowID, whatever record is on screen.
     ''' </summary>
     Public Sub BtnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnOK.Click
 
@@ -282,13 +282,13 @@ Public Class UserDescriptionInput1
         End If
         ' Does nothing when there is no positive LastRowID.
         If LastRowID > 0 Then
-            PreviousRawID = PreviousRawID + 1
-            If PreviousRawID < 1 Then
-                PreviousRawID = UpperIDlimit
-            ElseIf PreviousRawID > UpperIDlimit Then
-                PreviousRawID = 1
+            PreviousRowID = PreviousRowID + 1
+            If PreviousRowID < 1 Then
+                PreviousRowID = UpperIDlimit
+            ElseIf PreviousRowID > UpperIDlimit Then
+                PreviousRowID = 1
             End If
-            PreviousValues(PreviousRawID)
+            PreviousValues(PreviousRowID)
         End If
 
     End Sub
@@ -305,13 +305,13 @@ Public Class UserDescriptionInput1
             UpperIDlimit = LastRowID
         End If
         If LastRowID > 0 Then
-            PreviousRawID = PreviousRawID - 1
-            If PreviousRawID < 1 Then
-                PreviousRawID = UpperIDlimit
-            ElseIf PreviousRawID > UpperIDlimit Then
-                PreviousRawID = 1
+            PreviousRowID = PreviousRowID - 1
+            If PreviousRowID < 1 Then
+                PreviousRowID = UpperIDlimit
+            ElseIf PreviousRowID > UpperIDlimit Then
+                PreviousRowID = 1
             End If
-            PreviousValues(PreviousRawID)
+            PreviousValues(PreviousRowID)
         End If
     End Sub
 

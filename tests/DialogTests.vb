@@ -114,7 +114,7 @@ Public Class DialogTests
                        Dim browsed As New List(Of Double)
                        For Each arrow In {dialog.BTNgoBack, dialog.BTNgoForward, dialog.BTNgoForward}
                            arrow.PerformClick()
-                           browsed.Add(dialog.PreviousRawID)
+                           browsed.Add(dialog.PreviousRowID)
                        Next
                        Assert.Equal({1.0, 3.0, 2.0}, browsed)
                    Finally
